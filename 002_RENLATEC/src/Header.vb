@@ -613,6 +613,69 @@ Module Header
         alarm = 1
         palse = 2
     End Enum
+    ''' <summary>
+    ''' ComStat bits. Device_ok and Response_ok are the bits that the literal twins test (&amp;H1 port
+    ''' open, &amp;H2 answered). Model_read_end is &amp;H8 because ReadCom's comment gives
+    ''' ComFile_ok Or Model_read_end = &amp;H0C; it shares that bit with ComStatus.STS_MON.
+    ''' </summary>
+    Public Enum ComCondition
+        Device_ok = &H1
+        Response_ok = &H2
+        ComFile_ok = &H4
+        Model_read_end = &H8
+    End Enum
+    Public Enum ComStatus
+        STS_COM = &H1
+        STS_CTU = &H2
+        STS_MON = &H8
+    End Enum
+    ''' <summary>
+    ''' MonStat bits. &amp;H4, &amp;H10, &amp;H40 are taken by literals. Model_info is &amp;H20, the
+    ''' transfer bit (MonitorStatus.MON_DID) that ReadCom clears when no reply comes, so upload and
+    ''' download see the failure; Modelinfo, set at start, is another bit so that it does not look
+    ''' like a running transfer.
+    ''' </summary>
+    Public Enum MonStatus
+        Online = &H1
+        Online_End = &H2
+        Modelinfo = &H8
+        Model_info = &H20
+        Girid_Disp = &H80
+    End Enum
+    Public Enum MonitorStatus
+        MON_DID = &H20
+        MON_INF = &H80
+    End Enum
+    Public Enum MonitorState
+        MON_STA = DOONLINE
+        MON_ABO = DOONLINESET
+    End Enum
+    Public Enum MonCommType
+        Wrdata = &H1
+        datacheck = &H2
+        Savetofile = &H4
+    End Enum
+    ''' <summary>
+    ''' Command.Format of a block, as the '00H' to '06H' comments in upload give them.
+    ''' </summary>
+    Public Enum eModeid
+        Directcmd = 0
+        Functioncmd = 1
+        Examinationcmd = 2
+        Displaycmd = 3
+        LinearCurve = 4
+        TrendData = 5
+        ZeroScaling = 6
+    End Enum
+    Public Enum EnmCommand
+        sc_StatusInf1 = Com_00B2
+    End Enum
+    ''' <summary>
+    ''' Debug is DataFileNo 3, the table of CommandRead's Case Else; ReadCom only sets 0 to 2.
+    ''' </summary>
+    Public Enum eData
+        Debug = 3
+    End Enum
     ''-------------------------------------------------------------------------------
     ''-------------------------------------------------------------------------------
     ''   範囲データ構造体定義

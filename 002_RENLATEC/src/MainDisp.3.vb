@@ -336,6 +336,18 @@ Partial Public Class MainDisp
 
     End Sub
 
+    Private LastWindowState As FormWindowState = FormWindowState.Normal
+
+    ''' <summary>
+    ''' Maximising and restoring raise no ResizeEnd, so a change of window state rescales here.
+    ''' </summary>
+    Private Sub Form_Resize(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.WindowState <> LastWindowState Then
+            LastWindowState = Me.WindowState
+            MainDisp_Resize()
+        End If
+    End Sub
+
     Private Sub MainDisp_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         ' Layout runs once when a resize finishes, not at every drag step.
         MainDisp_Resize()

@@ -445,6 +445,33 @@ Partial Public Class MainDisp
 
     End Sub
 
+    ''' <summary>
+    ''' Fills Cmb_1 with the device names of the family that the radio buttons choose: those
+    ''' starting "SG" for RdB_1, the others for RdB_2. The callers select an item.
+    ''' </summary>
+    Private Sub Cmb1DataChenge()
+        Cmb_1.Items.Clear()
+        For Each DeviceName As String In DeviceNames
+            If DeviceName.StartsWith("SG") = RdB_1.Checked Then
+                Cmb_1.Items.Add(DeviceName)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs when RdB_1 is checked or unchecked, so it covers RdB_2 too: refills Cmb_1 for the other
+    ''' family without asking, then selects its first model, which Cmb_1_SelectedIndexChanged
+    ''' confirms and loads.
+    ''' </summary>
+    Private Sub RdB_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        RemoveHandler Cmb_1.TextChanged, AddressOf Cmb_1_SelectedIndexChanged
+        Cmb1DataChenge()
+        AddHandler Cmb_1.TextChanged, AddressOf Cmb_1_SelectedIndexChanged
+        If Cmb_1.Items.Count > 0 Then
+            Cmb_1.SelectedIndex = 0
+        End If
+    End Sub
+
 #Region "表示コンボボックス加工"
     '*****************************************************************************************************
     '選択された表示コンボボックスのテーブルを設定する
@@ -515,15 +542,15 @@ Partial Public Class MainDisp
                             If Header.JE_flg Then
                                 ' Combo_Format 20 data is one-based, so Data 3 shows item index 2;
                                 ' other lists use Data as the index directly.
-                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format).Item(Com.Data - 1).EN_Data
+                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format)(Com.Data - 1).EN_Data
                             Else
-                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format).Item(Com.Data - 1).JP_Data
+                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format)(Com.Data - 1).JP_Data
                             End If
                         Else
                             If Header.JE_flg Then
-                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format).Item(Com.Data).EN_Data
+                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format)(Com.Data).EN_Data
                             Else
-                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format).Item(Com.Data).JP_Data
+                                dgView(Com.Format).Rows(dtxNo(Com.Format)).Cells(1).Value = CmbData.ComboItem(LoadData.Command(count).Combo_Format)(Com.Data).JP_Data
                             End If
                         End If
                     Else

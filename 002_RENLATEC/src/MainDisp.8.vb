@@ -38,7 +38,7 @@ Partial Public Class MainDisp
 
             'RUN／STOP状態チェック
             ReadNo = EnmCommand.sc_StatusInf1
-            Itemdata = Microsoft.VisualBasic.Right("0000" + Microsoft.VisualBasic.Hex(CommandAdr.Item(EnmCommand.sc_StatusInf1)), 4)
+            Itemdata = Microsoft.VisualBasic.Right("0000" + Microsoft.VisualBasic.Hex(CommandAdr(EnmCommand.sc_StatusInf1)), 4)
             ans = Sendcomm(strAdr, "00", "03", Itemdata, "", Retry, Dnum, Bnum)
             ReadCom(ans, ReadNo)
 
@@ -110,7 +110,7 @@ Partial Public Class MainDisp
             Dnum = Nothing
             Bnum = Nothing
             ReadNo = EnmCommand.sc_StatusInf1
-            Itemdata = Microsoft.VisualBasic.Right("0000" + Microsoft.VisualBasic.Hex(CommandAdr.Item(EnmCommand.sc_StatusInf1)), 4)
+            Itemdata = Microsoft.VisualBasic.Right("0000" + Microsoft.VisualBasic.Hex(CommandAdr(EnmCommand.sc_StatusInf1)), 4)
             ans = Sendcomm(strAdr, "00", "03", Itemdata, "", Retry, Dnum, Bnum)
             ReadCom(ans, ReadNo)
 

@@ -15,6 +15,16 @@ Partial Public Class MainDisp
 
     Public Event Upload_Event As Upload_EventEventHandler
     Public Event Data_Change As Data_ChangeEventHandler
+    Public Delegate Sub Upload_EventEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub Data_ChangeEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+
+    ''' <summary>
+    ''' A combo row: its row in grid dgv (the command's Format).
+    ''' </summary>
+    Public Structure CmbAddr
+        Public addr As Integer
+        Public dgv As Integer
+    End Structure
 
 
 

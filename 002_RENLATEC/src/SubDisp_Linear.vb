@@ -140,6 +140,69 @@ Public Class SubDisp_Linear
     End Sub
 
 
+    ''' <summary>
+    ''' Draws the graph into a new canvas of width by height pixels, in a 1200 by 1200 space scaled
+    ''' by Window_X and Window_Y. Both axes run from LinearSize_Min to LinearSize_Max, labelled with
+    ''' LinearDeg decimals in nmX and nmY steps. SGL (LinearFlag) draws the table points
+    ''' (LinearX_Data, LinearY_Data) joined by lines; the ratio models draw one line per channel
+    ''' (two with doubleFlag): from Ratio and Bias when RatioFlag is set, reversed by
+    ''' nomalReverseFlag, otherwise through (Inposi1, outVal1) and (Inposi2, outVal2).
+    ''' </summary>
+    Private Sub MakeNumber(ByVal width As Integer, ByVal height As Integer)
+        canvas = New Bitmap(Math.Max(width, 1), Math.Max(height, 1))
+        Dim g As Graphics = Graphics.FromImage(canvas)
+        Dim fnt As New Font(FontFamily.GenericSansSerif, 9)
+        Dim x0 As Single = 150 * Window_X
+        Dim x1 As Single = 1150 * Window_X
+        Dim y0 As Single = 1100 * Window_Y
+        Dim y1 As Single = 50 * Window_Y
+        Dim span As Single = Math.Max(LinearSize_Max - LinearSize_Min, 1)
+        Dim px = Function(v As Single, a As Single, b As Single) a + (v - LinearSize_Min) * (b - a) / span
+        Dim text = Function(v As Single) (v / 10 ^ LinearDeg).ToString("F" & LinearDeg)
+
+        g.Clear(Color.White)
+        For i As Integer = 0 To CInt(nmX.Value)
+            Dim x As Single = x0 + i * (x1 - x0) / nmX.Value
+            g.DrawLine(Pens.LightGray, x, y0, x, y1)
+            g.DrawString(text(LinearSize_Min + span * i / nmX.Value), fnt, Brushes.Green, x - 20, y0 + 4)
+        Next
+        For i As Integer = 0 To CInt(nmY.Value)
+            Dim y As Single = y0 + i * (y1 - y0) / nmY.Value
+            g.DrawLine(Pens.LightGray, x0, y, x1, y)
+            g.DrawString(text(LinearSize_Min + span * i / nmY.Value), fnt, Brushes.Blue, 2, y - 7)
+        Next
+        g.DrawRectangle(Pens.Black, x0, y1, x1 - x0, y0 - y1)
+
+        If LinearFlag Then
+            Dim pts(24) As PointF
+            For i As Integer = 0 To 24
+                pts(i) = New PointF(px(LinearX_Data(i), x0, x1), px(LinearY_Data(i), y0, y1))
+            Next
+            g.DrawLines(Pens.Blue, pts)
+            For Each p As PointF In pts
+                g.FillEllipse(Brushes.Red, p.X - 3, p.Y - 3, 6, 6)
+            Next
+        Else
+            For ch As Integer = 0 To If(doubleFlag, 1, 0)
+                Dim ya, yb As Single
+                If RatioFlag Then
+                    ya = LinearSize_Min * Ratio(ch) / 100 + Bias(ch)
+                    yb = LinearSize_Max * Ratio(ch) / 100 + Bias(ch)
+                    If nomalReverseFlag(ch) Then
+                        ya = LinearSize_Min + LinearSize_Max - ya
+                        yb = LinearSize_Min + LinearSize_Max - yb
+                    End If
+                Else
+                    Dim slope As Single = (outVal2(ch) - outVal1(ch)) / If(Inposi2(ch) = Inposi1(ch), 1, Inposi2(ch) - Inposi1(ch))
+                    ya = outVal1(ch) + (LinearSize_Min - Inposi1(ch)) * slope
+                    yb = outVal1(ch) + (LinearSize_Max - Inposi1(ch)) * slope
+                End If
+                g.DrawLine(If(ch = 0, Pens.Red, Pens.Magenta), x0, px(ya, y0, y1), x1, px(yb, y0, y1))
+            Next
+        End If
+        g.Dispose()
+    End Sub
+
 #Region "リサイズ処理"
     ''' <summary>
     ''' Records the design-time position, size and font of each control, for up to four nesting

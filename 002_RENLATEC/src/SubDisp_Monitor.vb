@@ -249,8 +249,8 @@ Public Class SubDisp_Monitor
 
                         ' Worked values: Hex(20) is "14", padded to "0014"; Hex(40) is "28" and
                         ' stays "28".
-                        Header.Dnum = Right("0000" & Hex(20), 4)
-                        Header.Bnum = Right("00" & Hex(40), 2)
+                        Header.Dnum = Microsoft.VisualBasic.Right("0000" & Hex(20), 4)
+                        Header.Bnum = Microsoft.VisualBasic.Right("00" & Hex(40), 2)
                         Header.Itemdata = "00B0"
                         Header.ReadNo = 183
                         'ONLINE中++++++++++++++++++++++++++++++
@@ -260,8 +260,8 @@ Public Class SubDisp_Monitor
                             Header.MonComErr = Header.MonComErr Or &H20
                             Header.Monitor_Count = -1
                         Else
-                            Header.Dnum = Right("0000" & Hex(20), 4)
-                            Header.Bnum = Right("00" & Hex(40), 2)
+                            Header.Dnum = Microsoft.VisualBasic.Right("0000" & Hex(20), 4)
+                            Header.Bnum = Microsoft.VisualBasic.Right("00" & Hex(40), 2)
                             Header.MonComErr = 0
                             Header.ReadCom(r, Header.ReadNo)
                         End If

@@ -1,0 +1,76 @@
+Imports System.Threading
+Imports RENLATEC
+Imports TalvilioComm_V203
+
+''' <summary>
+''' Runs the program's code on one UI thread, as the program does (VB default form instances are
+''' per thread), answers its message boxes in order, and records their texts.
+''' </summary>
+Public Module Ui
+    Public ReadOnly Shown As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of String)
+    Private ReadOnly Home As String = Environment.GetEnvironmentVariable("HOME")
+    Private ReadOnly Marshal As Control = Start()
+
+    Private Function Start() As Control
+        Dim c As Control = Nothing
+        Dim ready As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                c = New Control
+                                c.CreateControl()
+                                Dim tick As New Windows.Forms.Timer With {.Interval = 20, .Enabled = True}
+                                AddHandler tick.Tick, AddressOf AnswerDialog
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+        Return c
+    End Function
+
+    ''' <summary>Runs action on the UI thread and passes on what it throws.</summary>
+    Public Sub Run(ByVal action As Action)
+        Dim failure As Exception = Nothing
+        Marshal.Invoke(Sub()
+                           Try
+                               action()
+                           Catch ex As Exception
+                               failure = ex
+                           End Try
+                       End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms
+            If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
+                Shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                Dim answer As String = If(Answers.Count > 0, Answers.Dequeue, "OK")
+                For Each c As Control In f.Controls
+                    If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = answer Then
+                        DirectCast(c, Button).PerformClick()
+                        Return
+                    End If
+                Next
+                f.Close()
+                Return
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Gives the test HOME the Setdata files that the installer puts there, and attaches the
+    ''' device stand-in of the named device file.
+    ''' </summary>
+    Public Function Device(ByVal deviceFile As String) As DeviceStandIn
+        Dim setdata As String = IO.Path.Combine(Home, "TALVILIO LORBEVIO", "TELRELOR-SGSH01M", "Setdata")
+        IO.Directory.CreateDirectory(setdata)
+        For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Setdata"))
+            If Not IO.File.Exists(IO.Path.Combine(setdata, IO.Path.GetFileName(f))) Then IO.File.Copy(f, IO.Path.Combine(setdata, IO.Path.GetFileName(f)))
+        Next
+        DeviceStandIn.DetachAll()
+        Return DeviceStandIn.Attach(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, deviceFile))
+    End Function
+End Module

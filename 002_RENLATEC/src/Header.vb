@@ -21,6 +21,10 @@ Module Header
     ''-------------------------------------------------------------------------------
     Public Const ComFile As String = "ComData.dt"
     ''' <summary>
+    ''' The Setdata folder under My Documents, which holds ComFile and the DataFile* tables.
+    ''' </summary>
+    Public Const SetdataFolder As String = "\TALVILIO LORBEVIO\TELRELOR-SGSH01M\Setdata\"
+    ''' <summary>
     ''' All files in this block are opened by bare name, so they resolve against the current
     ''' directory, which Main sets to the Setdata folder with ChDir.
     ''' </summary>
@@ -748,7 +752,7 @@ System.Threading.Thread.CurrentThread.CurrentUICulture
 
         ' The folder is created on first run. ChDir below makes it the base for ComFile and the
         ' DataFile* names.
-        strMyPath = strMyPath + "\TALVILIO LORBEVIO\TELRELOR-SGSH01M\Setdata\"
+        strMyPath = strMyPath + SetdataFolder
 
         If System.IO.Directory.Exists(strMyPath) Then                                       '設定デフォルトフォルダを設定
         Else
@@ -935,8 +939,8 @@ err:     '2011.06
 
 
     ''' <summary>
-    ''' Same reconnect as SetSpeed but without the model-name request. Device_ok is cleared before
-    ''' the open and set right after it, whether or not the device answers.
+    ''' Same reconnect as SetSpeed but without the model-name request. Device_ok and Response_ok are
+    ''' cleared before the open; Device_ok is set right after it, Response_ok only by an answer.
     ''' </summary>
     Public Function SetSpeed1(ByVal IniPort As String, ByVal IniSpeed As String) As String
         Dim res As String
@@ -947,7 +951,7 @@ err:     '2011.06
         SGCom.PortClose()
         Comopenflg = False
 
-        ComStat = ComStat And Not ComCondition.Device_ok    '2016.03.02
+        ComStat = ComStat And Not (ComCondition.Device_ok Or ComCondition.Response_ok)    '2016.03.02
 
         SGCom.ComMsgCheck = False    '2016.10.25
 
@@ -992,7 +996,7 @@ Err:     '2
     Public Sub WriteCom()
         Dim sw As System.IO.StreamWriter
         Dim fname As String
-        fname = path + "\ComData.dt"
+        fname = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) + SetdataFolder + ComFile
         '書き込むファイルが既に存在している場合は、上書きする
         Dim enc As System.Text.Encoding
         Dim sb As StringBuilder = New StringBuilder(8)
@@ -1043,7 +1047,7 @@ Err:     '2
         If System.IO.File.Exists(fname) Then
             Dim att As FileAttribute
             att = att And Not FileAttribute.ReadOnly
-            System.IO.File.SetAttributes(ComFile, att)
+            System.IO.File.SetAttributes(fname, att)
         End If
         sw = New System.IO.StreamWriter(fname, False, enc)
 
@@ -1052,7 +1056,7 @@ Err:     '2
         sw.Close()
 
         ' The file is left read-only after each save.
-        System.IO.File.SetAttributes(ComFile, FileAttributes.ReadOnly)
+        System.IO.File.SetAttributes(fname, FileAttributes.ReadOnly)
 
         '----------------------------------------------------
         '   変換読込は全データ読込を一度実行したとき
@@ -1618,6 +1622,7 @@ Err:     '2
                                                     ComCondition.ComFile_ok) Then
                     MainDisp.Status1Check()
                 Else
+                    MainDisp.Status1Check()
                     MsgBox(My.Resources.msgbox006 & vbNewLine & My.Resources.msgbox007)
                 End If
         End Select

@@ -138,9 +138,9 @@ Partial Public Class MainDisp
         Next
         'シリーズ選択
         Cmb_1.Text = Nothing
-        ' The handler is attached after the text is cleared, so clearing doesn't fire it. The
-        ' Cmb_1.Text assignments below do fire it.
-        AddHandler Cmb_1.TextChanged, New System.EventHandler(AddressOf Cmb_1_SelectedIndexChanged)
+        ' The handler, on SelectedIndexChanged (Mono raises no TextChanged for a DropDownList), is
+        ' attached after the text is cleared, so clearing doesn't fire it; the selections below do.
+        AddHandler Cmb_1.SelectedIndexChanged, New System.EventHandler(AddressOf Cmb_1_SelectedIndexChanged)
         If TypeName1 <> Nothing Then
             Try
                 ' Substring throws for a name shorter than 3 characters, and the Catch then

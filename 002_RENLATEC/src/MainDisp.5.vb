@@ -30,7 +30,7 @@ Partial Public Class MainDisp
                     If Cmb_1.SelectedItem <> Header.TypeName1 Then
                         ' Only the first "-" separated part of TypeName1 is used, since the loop
                         ' exits after one pass: "SGB-X" selects "SGB". Setting Text can raise
-                        ' TextChanged and reload the model through Cmb_1_SelectedIndexChanged.
+                        ' SelectedIndexChanged and reload the model through Cmb_1_SelectedIndexChanged.
                         strArray = Header.TypeName1.Split("-")
                         For Each temp As String In strArray
                             Cmb_1.Text = temp
@@ -402,7 +402,7 @@ Partial Public Class MainDisp
             'TU-2000変更信号受信時フラグOFF
             If (Header.MonStat And &H4) = &H4 Then
                 ' Picking the model already loaded does nothing. Restoring TypeName2 below
-                ' re-enters this handler through TextChanged and ends here.
+                ' re-enters this handler through SelectedIndexChanged and ends here.
                 If Cmb_1.SelectedItem = Header.TypeName2 Then
                     Exit Sub
                 End If
@@ -464,9 +464,9 @@ Partial Public Class MainDisp
     ''' confirms and loads.
     ''' </summary>
     Private Sub RdB_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RemoveHandler Cmb_1.TextChanged, AddressOf Cmb_1_SelectedIndexChanged
+        RemoveHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
         Cmb1DataChenge()
-        AddHandler Cmb_1.TextChanged, AddressOf Cmb_1_SelectedIndexChanged
+        AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
         If Cmb_1.Items.Count > 0 Then
             Cmb_1.SelectedIndex = 0
         End If
@@ -494,14 +494,14 @@ Partial Public Class MainDisp
         Dim addr_count As Integer = 0       'dgView用行位置指定用カウンター
         Dim cmbtype As String
         ' A new model reloads its file from "Device\<name>.dt" under the application folder. With
-        ' MonStat bit &H10 set the selection is first put back to TypeName2, with TextChanged
+        ' MonStat bit &H10 set the selection is first put back to TypeName2, with SelectedIndexChanged
         ' detached so the handler is not re-entered, and that model's file is read again.
         If Cmb_1.SelectedItem <> Header.TypeName2 Then
             cmbtype = My.Application.Info.DirectoryPath
             If (Header.MonStat And &H10) = &H10 Then
-                RemoveHandler Me.Cmb_1.TextChanged, AddressOf Me.Cmb_1_SelectedIndexChanged
+                RemoveHandler Me.Cmb_1.SelectedIndexChanged, AddressOf Me.Cmb_1_SelectedIndexChanged
                 Cmb_1.SelectedItem = Header.TypeName2
-                AddHandler Me.Cmb_1.TextChanged, AddressOf Me.Cmb_1_SelectedIndexChanged
+                AddHandler Me.Cmb_1.SelectedIndexChanged, AddressOf Me.Cmb_1_SelectedIndexChanged
             End If
             cmbtype &= "\Device\" & Cmb_1.SelectedItem & ".dt"
             Header.TypeName2 = Cmb_1.SelectedItem

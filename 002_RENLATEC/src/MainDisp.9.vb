@@ -63,7 +63,7 @@ Partial Public Class MainDisp
                             Next
                             ' The handler is detached so that the combo changes made here do not
                             ' fire it. It is reattached only after SelectedItem has been set.
-                            RemoveHandler Cmb_1.TextChanged, AddressOf Cmb_1_SelectedIndexChanged
+                            RemoveHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
                             ' The first two characters choose the model family. An "SG" prefix
                             ' selects RdB_1, any other prefix selects RdB_2, and the list is
                             ' refilled before SelectedItem is set.
@@ -84,7 +84,7 @@ Partial Public Class MainDisp
                                 AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                             End If
                             Cmb_1.SelectedItem = TypeName2
-                            AddHandler Cmb_1.TextChanged, AddressOf Cmb_1_SelectedIndexChanged
+                            AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
 
                             Header.TypeName2 = Cmb_1.SelectedItem
                             TabControl1.SelectedIndex = 0

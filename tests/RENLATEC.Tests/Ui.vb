@@ -43,6 +43,45 @@ Public Module Ui
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
+    ''' <summary>The program's main window, its default instance, shown.</summary>
+    Public Function Main() As MainDisp
+        Dim m As MainDisp = Nothing
+        Run(Sub()
+                m = Global.RENLATEC.My.MyProject.Forms.MainDisp
+                If Not m.Visible Then m.Show()
+            End Sub)
+        Settle()
+        Return m
+    End Function
+
+    ''' <summary>Lets the UI thread handle what is queued (timers, paints).</summary>
+    Public Sub Settle(Optional ByVal ms As Integer = 300)
+        Thread.Sleep(ms)
+        Run(Sub() Application.DoEvents())
+    End Sub
+
+    ''' <summary>Calls a private member of the program.</summary>
+    Public Function Invoke(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    ''' <summary>A private field of the program.</summary>
+    Public Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(target)
+    End Function
+
+    ''' <summary>Types text into a cell of a grid as a user does, ending the edit.</summary>
+    Public Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal text As String)
+        Run(Sub()
+                grid.Focus()
+                grid.CurrentCell = grid.Rows(row).Cells(1)
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = text
+                grid.EndEdit()
+            End Sub)
+        Settle()
+    End Sub
+
     Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms
             If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then

@@ -1,0 +1,89 @@
+Imports RENLATEC
+Imports ComCommandCheck
+
+Public Class MainDispTests
+
+    Private Shared Function Loaded(ByVal m As MainDisp) As ComCommand
+        Return DirectCast(Ui.Field(m, "LoadData"), ComCommand)
+    End Function
+
+    ''' <summary>Selects a model in Cmb_1 as a user does and answers the two questions.</summary>
+    Friend Shared Sub Pick(ByVal m As MainDisp, ByVal model As String, ByVal ParamArray answers() As String)
+        For Each a In answers
+            Ui.Answers.Enqueue(a)
+        Next
+        Ui.Run(Sub() m.Cmb_1.SelectedItem = model)
+        Ui.Settle()
+    End Sub
+
+    <Fact>
+    Public Sub StartsShowingTheSelectedModelsSettings()
+        Ui.Device("converter.dev")
+        Dim m = Ui.Main()
+        Ui.Run(Sub()
+                   Assert.True(m.Visible)
+                   Assert.Equal(Header.TypeName2, m.Cmb_1.SelectedItem)
+                   Assert.Equal(Loaded(m).Command(0).Name, m.DG_data1.Rows(0).Cells(0).Value)
+                   Assert.Equal("NG", m.StatusLabel1.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingAModelLoadsItsFileAfterTwoYes()
+        Dim m = Ui.Main()
+        Pick(m, "SGL", "Yes", "Yes")
+        Ui.Run(Sub()
+                   Assert.Equal("SGL", Header.TypeName2)
+                   Assert.Equal("Table X01", Loaded(m).Command(21).Name)
+                   Assert.Equal(2, m.TabControl1.TabCount)
+                   Assert.True(m.Btn_02.Visible)
+               End Sub)
+        Pick(m, "SGF", "No")
+        Ui.Run(Sub()
+                   Assert.Equal("SGL", Header.TypeName2)
+                   Assert.Equal("SGL", m.Cmb_1.SelectedItem)
+                   Assert.Equal(79, Loaded(m).Command.Count)
+               End Sub)
+        Ui.Answers.Enqueue("Yes")
+        Ui.Answers.Enqueue("Yes")
+        Ui.Run(Sub() m.RdB_2.Checked = True)
+        Ui.Settle()
+        Ui.Run(Sub()
+                   Assert.Equal("ACV", Header.TypeName2)
+                   Assert.Equal(New Object() {"ACV"}, m.Cmb_1.Items.Cast(Of Object).ToArray)
+                   Assert.Equal(24, Loaded(m).Command.Count)
+                   Assert.Equal(1, m.TabControl1.TabCount)
+                   Assert.False(m.Btn_02.Visible)
+               End Sub)
+        Ui.Answers.Enqueue("Yes")
+        Ui.Answers.Enqueue("Yes")
+        Ui.Run(Sub() m.RdB_1.Checked = True)
+        Ui.Settle()
+        Pick(m, "SGL", "Yes", "Yes")
+        Assert.Equal("SGL", Header.TypeName2)
+    End Sub
+
+    <Fact>
+    Public Sub EditsAreLimitedAndDependentLimitsFollow()
+        Dim m = Ui.Main()
+        Pick(m, "SGL", "Yes", "Yes")
+        Dim c = Loaded(m)
+        Ui.Shown.Clear()
+        Ui.Type(m.DG_data1, 6, "25")                               ' Filter time, 0.0 to 9.9
+        Assert.Equal(99, c.Command(7).Data)
+        Ui.Run(Sub() Assert.Equal("9.9", m.DG_data1.Rows(6).Cells(1).Value))
+        Assert.Single(Ui.Shown)
+        Ui.Type(m.DG_data1, 6, "abc")
+        Assert.Equal(2, Ui.Shown.Count)
+        Assert.Equal(99, c.Command(7).Data)
+        Ui.Run(Sub() Assert.Equal("-19.99 to 20.00", m.DG_data1.Rows(3).Cells(2).Value))
+        Ui.Run(Sub() m.DG_data1.Rows(0).Cells(1).Value = "TC")       ' Input type, a choice row
+        Ui.Settle()
+        Assert.Equal(1, c.Model)
+        Assert.Equal(-200, c.Command(4).Data)
+        Ui.Run(Sub()
+                   Assert.Equal("Input scale low", m.DG_data1.Rows(3).Cells(0).Value)
+                   Assert.Equal("-200 to 1370", m.DG_data1.Rows(3).Cells(2).Value)
+               End Sub)
+    End Sub
+End Class

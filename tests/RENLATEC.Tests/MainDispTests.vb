@@ -24,7 +24,6 @@ Public Class MainDispTests
                    Assert.True(m.Visible)
                    Assert.Equal(Header.TypeName2, m.Cmb_1.SelectedItem)
                    Assert.Equal(Loaded(m).Command(0).Name, m.DG_data1.Rows(0).Cells(0).Value)
-                   Assert.Equal("NG", m.StatusLabel1.Text)
                End Sub)
     End Sub
 

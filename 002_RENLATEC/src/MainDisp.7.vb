@@ -223,6 +223,9 @@ Partial Public Class MainDisp
                         Exit Sub
                     End If
 
+                    ' Cmb_1 is switched to the model read, with its handler detached as File load
+                    ' does, and that model's Device file is loaded.
+                    RemoveHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
                     'ドライブタイプ（G_B_等）が異なる場合、TabContorol1のタブを最初に戻し選択;
                     If Cmb_1.Text.Substring(0, 2) <> TypeName2.Substring(0, 2) Then
                         Cmb_1.Items.Clear()
@@ -240,6 +243,9 @@ Partial Public Class MainDisp
                         Cmb1DataChenge()
                         AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                     End If
+                    Cmb_1.SelectedItem = TypeName2
+                    AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
+                    DataFileRead(My.Application.Info.DirectoryPath & "\Device\" & TypeName2 & ".dt")
                     TabControl1.SelectedIndex = 0
 
                     If LinearDispflg = True Then

@@ -1,0 +1,50 @@
+Imports RENLATEC
+Imports ComCommandCheck
+
+Public Class TransferTests
+
+    Private Shared Function Loaded(ByVal m As MainDisp) As ComCommand
+        Return DirectCast(Ui.Field(m, "LoadData"), ComCommand)
+    End Function
+
+    Private Shared Sub Upload(ByVal m As MainDisp)
+        Ui.Answers.Enqueue("No")                                          ' do not save first
+        Ui.Run(Sub() m.ToolStripUpload.PerformClick())
+        Ui.Settle()
+    End Sub
+
+    <Fact>
+    Public Sub UploadReadsEveryBlockAndSwitchesToTheDevicesModel()
+        Dim device = Ui.Device("converter.dev")
+        Dim m = Ui.Main()
+        MainDispTests.Pick(m, "SGF", "Yes", "Yes")
+        Upload(m)
+        Dim c = Loaded(m)
+        Ui.Run(Sub()
+                   Assert.Equal("SGL", m.Cmb_1.SelectedItem)
+                   Assert.Equal("SGL", Header.TypeName2)
+                   Assert.Equal(79, c.Command.Count)
+                   Assert.Equal("SGL-11-AB3C", m.lbName1.Text)
+                   Assert.Equal("0.00", m.DG_data1.Rows(3).Cells(1).Value)        ' 0014 from the device
+                   Assert.Equal("0 to 10 V", m.DG_data2.Rows(0).Cells(1).Value)   ' 0020, a choice row
+                   Assert.Equal("0.0", m.DG_data2.Rows(2).Cells(1).Value)         ' 0022 with 0021's decimals
+                   Assert.Equal("6", m.DG_data3.Rows(2).Cells(1).Value)           ' 0062
+               End Sub)
+        For Each cmd In c.Command
+            Dim word = device.Register(Convert.ToInt32(cmd.Address, 16))
+            Assert.Equal(If(word > &H7FFF, word - &H10000, word), cmd.Data)
+        Next
+
+        DeviceStandIn_DetachAll()
+        c.Command(7).Data = 42
+        Ui.Shown.Clear()
+        Upload(m)
+        Assert.NotEmpty(Ui.Shown)
+        Assert.Equal(42, c.Command(7).Data)
+        Assert.Equal(79, Loaded(m).Command.Count)
+    End Sub
+
+    Private Shared Sub DeviceStandIn_DetachAll()
+        TalvilioComm_V203.DeviceStandIn.DetachAll()
+    End Sub
+End Class

@@ -70,7 +70,7 @@ Partial Public Class MainDisp
             Next
             TypeName2 = TypeNameWk
             If TypeName2 = "SGHH" Or TypeName2 = "SGHL" Then TypeName2 = "SGH"
-
+            If TypeName2 = "SGAL" Or TypeName2 = "SGAU" Then TypeName2 = TypeName2 & "-xx" & TypeName1.Split("-")(1).Substring(2, 1) & "x"
 
             If Cmb_1.SelectedItem <> TypeName2 Then
                 MsgBox(My.Resources.msgbox018 & vbCrLf & My.Resources.msgbox023 & TypeName2 & vbCrLf & My.Resources.msgbox017, 6, My.Resources.msg003) 'ファイルの種類が間違っています。'

@@ -4,6 +4,7 @@ Imports TalvilioComm_V203
 Public Class CommTests
 
     Private Shared Sub Connect(ByVal address As String)
+        Ui.Main()                                                         ' the program has started
         Header.SGCom = New STDComm With {.Port = "COM1", .TimeOut = 100}
         Header.strAdr = address
         Header.Retry = "2"

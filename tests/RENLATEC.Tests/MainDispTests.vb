@@ -9,6 +9,7 @@ Public Class MainDispTests
 
     ''' <summary>Selects a model in Cmb_1 as a user does and answers the two questions.</summary>
     Friend Shared Sub Pick(ByVal m As MainDisp, ByVal model As String, ByVal ParamArray answers() As String)
+        If m.Cmb_1.SelectedItem = model Then Return
         For Each a In answers
             Ui.Answers.Enqueue(a)
         Next
@@ -76,8 +77,7 @@ Public Class MainDispTests
         Assert.Equal(2, Ui.Shown.Count)
         Assert.Equal(99, c.Command(7).Data)
         Ui.Run(Sub() Assert.Equal("-19.99 to 20.00", m.DG_data1.Rows(3).Cells(2).Value))
-        Ui.Run(Sub() m.DG_data1.Rows(0).Cells(1).Value = "TC")       ' Input type, a choice row
-        Ui.Settle()
+        Ui.Type(m.DG_data1, 0, "TC")                                ' Input type, a choice row
         Assert.Equal(1, c.Model)
         Assert.Equal(-200, c.Command(4).Data)
         Ui.Run(Sub()

@@ -47,4 +47,49 @@ Public Class TransferTests
     Private Shared Sub DeviceStandIn_DetachAll()
         TalvilioComm_V203.DeviceStandIn.DetachAll()
     End Sub
+
+    Private Shared Sub Download(ByVal m As MainDisp)
+        Ui.Answers.Enqueue("Yes")                                         ' msgbox013: download?
+        Ui.Run(Sub() m.ToolStripDownload.PerformClick())
+        Ui.Settle()
+    End Sub
+
+    Private Shared Sub AssertDeviceHolds(ByVal device As TalvilioComm_V203.DeviceStandIn, ByVal c As ComCommand)
+        For Each cmd In c.Command
+            Dim word = device.Register(Convert.ToInt32(cmd.Address, 16))
+            Assert.Equal(If(word > &H7FFF, word - &H10000, word), cmd.Data)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DownloadWritesTheEditsOfTwoGrids()
+        Dim device = Ui.Device("converter.dev")
+        Dim m = Ui.Main()
+        MainDispTests.Pick(m, "SGL", "Yes", "Yes")
+        Ui.Type(m.DG_data1, 6, "3.5")                                     ' Filter time, 0017
+        Ui.Type(m.DG_data2, 5, "100.0")                                   ' Output limit high, 0025
+        Download(m)
+        Assert.Equal(35, device.Register(&H17))
+        Assert.Equal(1000, device.Register(&H25))
+        AssertDeviceHolds(device, Loaded(m))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadRefusesOnlyAnotherModel()
+        Dim alarm = Ui.Device("alarm.dev")
+        Dim m = Ui.Main()
+        MainDispTests.Pick(m, "SGAL-xx3x", "Yes", "Yes")
+        Header.ComStat = 0                                                 ' not connected yet
+        Ui.Shown.Clear()
+        Download(m)
+        Assert.Equal({Global.RENLATEC.My.Resources.msgbox013}, Ui.Shown)
+        AssertDeviceHolds(alarm, Loaded(m))
+
+        Dim pulse = Ui.Device("pulse.dev")
+        Ui.Shown.Clear()
+        Download(m)
+        Assert.Equal(2, Ui.Shown.Count)
+        Assert.StartsWith(Global.RENLATEC.My.Resources.msgbox018, Ui.Shown(1))
+        Assert.Equal(20, pulse.Register(&H21))
+    End Sub
 End Class

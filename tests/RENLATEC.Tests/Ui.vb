@@ -70,16 +70,26 @@ Public Module Ui
         Return target.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(target)
     End Function
 
-    ''' <summary>Types text into a cell of a grid as a user does, ending the edit.</summary>
+    ''' <summary>Types text into a cell of a grid, or picks it from a choice cell's list, as a user does.</summary>
     Public Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal text As String)
         Run(Sub()
                 grid.Focus()
                 grid.CurrentCell = grid.Rows(row).Cells(1)
-                grid.BeginEdit(True)
-                grid.EditingControl.Text = text
+            End Sub)
+        Settle(100)
+        Run(Sub()
+                If Not grid.BeginEdit(True) Then Throw New InvalidOperationException("no edit in " & grid.Name)
+                If TypeOf grid.EditingControl Is ComboBox Then
+                    DirectCast(grid.EditingControl, ComboBox).SelectedItem = text
+                Else
+                    grid.EditingControl.Text = text
+                End If
                 grid.EndEdit()
             End Sub)
-        Settle()
+        Dim timer As Windows.Forms.Timer = DirectCast(grid.FindForm, MainDisp).tmViewChange
+        Do
+            Settle(100)
+        Loop While timer.Enabled
     End Sub
 
     Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)

@@ -4,7 +4,7 @@ Imports TalvilioComm_V203
 
 ''' <summary>
 ''' Runs the program's code on one UI thread, as the program does (VB default form instances are
-''' per thread), answers its message boxes in order, and records their texts.
+''' per thread), answers its message boxes and file dialogs in order, and records the messages.
 ''' </summary>
 Public Module Ui
     Public ReadOnly Shown As New List(Of String)
@@ -94,6 +94,18 @@ Public Module Ui
 
     Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms
+            If f.GetType.Name = "DialogForm" AndAlso f.Visible AndAlso Answers.Count > 0 Then
+                ' A file dialog: the answer is the file name, or Cancel.
+                Dim answer As String = Answers.Dequeue
+                Dim buttons = f.Controls.OfType(Of Button).ToList
+                If answer = "Cancel" Then
+                    buttons.First(Function(b) b.Text = "Cancel").PerformClick()
+                Else
+                    f.Controls.OfType(Of ComboBox).Where(Function(b) b.GetType Is GetType(ComboBox)).Last.Text = answer
+                    buttons.First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                End If
+                Return
+            End If
             If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
                 Shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 Dim answer As String = If(Answers.Count > 0, Answers.Dequeue, "OK")

@@ -7,9 +7,12 @@ Public Class MainDispTests
         Return DirectCast(Ui.Field(m, "LoadData"), ComCommand)
     End Function
 
-    ''' <summary>Selects a model in Cmb_1 as a user does and answers the two questions.</summary>
+    ''' <summary>
+    ''' Selects a model in Cmb_1 as a user does and answers the two questions. A model already
+    ''' selected is loaded afresh by selecting another of its family first.
+    ''' </summary>
     Friend Shared Sub Pick(ByVal m As MainDisp, ByVal model As String, ByVal ParamArray answers() As String)
-        If m.Cmb_1.SelectedItem = model Then Return
+        If m.Cmb_1.SelectedItem = model Then Pick(m, m.Cmb_1.Items.Cast(Of String).First(Function(x) x <> model), "Yes", "Yes")
         For Each a In answers
             Ui.Answers.Enqueue(a)
         Next

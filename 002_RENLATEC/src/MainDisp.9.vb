@@ -227,6 +227,16 @@ Partial Public Class MainDisp
         SubDisp_Info.Activate()
     End Sub
 
+    ''' <summary>
+    ''' Opens the monitor window, the default instance that upload and download pause and resume,
+    ''' and marks it open in MonStat (&amp;H40), which MainDisp_FormClosing reads.
+    ''' </summary>
+    Private Sub Btn_Monitor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Monitor.Click
+        SubDisp_Monitor.Show()
+        SubDisp_Monitor.Activate()
+        MonStat = MonStat Or &H40
+    End Sub
+
     Private Sub MultiMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MultiMenuItem.Click
         Dim cnt As Short = 0
 

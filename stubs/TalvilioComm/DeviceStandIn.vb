@@ -230,6 +230,10 @@ Namespace TalvilioComm_V203
                     Case &H6
                         If n <> 6 Then Return Fault(request, 3)
                         _registers(Word(request, 2)) = Word(request, 4)
+                        ' Register 0001 is the mode, 0 auto or 1 manual; status 00B2 bit 13 shows manual.
+                        If Word(request, 2) = 1 Then
+                            _registers(&HB2) = If(Word(request, 4) = 0, _registers(&HB2) And Not &H2000, _registers(&HB2) Or &H2000)
+                        End If
                         Return CType(request.Clone(), Byte())
 
                     Case &H10

@@ -123,6 +123,8 @@ Partial Public Class MainDisp
         ' belong to.
         Main_Wid = container.Width
         Main_Hei = container.Height
+        Tab_Main_Wid = TabControl1.ItemSize.Width
+        Tab_Main_Hei = TabControl1.ItemSize.Height
 
 
         Dim fn As String = path & "\SizeData.dt"

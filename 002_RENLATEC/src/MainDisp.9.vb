@@ -237,6 +237,19 @@ Partial Public Class MainDisp
         MonStat = MonStat Or &H40
     End Sub
 
+    ''' <summary>
+    ''' Opens the linearization graph with this window's combo lists, kept in Header.Linear so that a
+    ''' model change, an upload or a close can close it; while it is open it is brought forward.
+    ''' </summary>
+    Private Sub Btn_02_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_02.Click
+        If Not LinearDispflg Then
+            Linear = New SubDisp_Linear(CmbData)
+            LinearDispflg = True
+        End If
+        Linear.Show()
+        Linear.Activate()
+    End Sub
+
     Private Sub MultiMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MultiMenuItem.Click
         Dim cnt As Short = 0
 

@@ -298,7 +298,30 @@ Public Class ViewMode
         Return num
     End Function
 
+    ''' <summary>
+    ''' Builds tbBox, column 0 the leftmost box, shows Multi_Text in the boxes the way
+    ''' ViewChangeUpload does (upper box N = Multi_Text(N), lower box N = Multi_Text(N + 4)), then
+    ''' attaches the box handlers and follows MainDisp.Upload_Event.
+    ''' </summary>
+    Private Sub ViewMode_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+        tbBox = {New tbView With {.Data = {tbUp3, tbUp2, tbUp1, tbUp0}}, New tbView With {.Data = {tbDown3, tbDown2, tbDown1, tbDown0}}}
+        For rows As Integer = 0 To 1
+            For column As Integer = 0 To 3
+                tbBox(rows).Data(column).Text = Multi_Text(rows * 4 + 3 - column)
+                AddHandler tbBox(rows).Data(column).TextChanged, AddressOf Text_TextChanged
+                AddHandler tbBox(rows).Data(column).KeyDown, AddressOf Text_KeyPless
+                AddHandler tbBox(rows).Data(column).LostFocus, AddressOf Text_LostFocus
+            Next
+        Next
+        AddHandler MainDisp.Upload_Event, AddressOf Me.ViewChangeUpload
+    End Sub
+
+    ''' <summary>
+    ''' OK: ViewMode_FormClosing writes the boxes back as the window closes; closing otherwise
+    ''' changes nothing.
+    ''' </summary>
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+        AddHandler Me.FormClosing, AddressOf ViewMode_FormClosing
         Me.Close()
     End Sub
 

@@ -234,6 +234,19 @@ Partial Public Class MainDisp
         Next
     End Sub
 
+    ''' <summary>
+    ''' A newly shown page gets what FormShown and MainDisp_Resize give the first page: the layout,
+    ''' and the current cell in its first grid (grid 0 or 4) while its other grids have none.
+    ''' </summary>
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+        selectDgv = If(TabControl1.SelectedIndex = 1, 4, 0)
+        MainDisp_Resize()
+        If dgView(selectDgv).RowCount > 0 Then
+            dgView(selectDgv).CurrentCell = dgView(selectDgv).Rows(0).Cells(1)
+            dgView(selectDgv).Focus()
+        End If
+    End Sub
+
     Public Sub DataGridView_FocusChange(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim dgv As DataGridView
         Dim No As Integer

@@ -250,6 +250,24 @@ Partial Public Class MainDisp
         Linear.Activate()
     End Sub
 
+    ''' <summary>
+    ''' Opens the model information window and marks it open in MonStat (MON_INF), then reads the
+    ''' model from the device with the 2B request, connecting first as Cmb_TypeRead_Click does, so
+    ''' that datashori fills its labels. Its OK clears the bit.
+    ''' </summary>
+    Private Sub VerMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerMenuItem1.Click
+        SubDisp_Info1.Show()
+        SubDisp_Info1.Activate()
+        MonStat = MonStat Or MonitorStatus.MON_INF
+        If (ComStat And ComStatus.STS_CTU) <> ComStatus.STS_CTU Then
+            CommState = 7
+            MainWork()
+        End If
+        Dnum = Nothing
+        Bnum = Nothing
+        ReadCom(Sendcomm(strAdr, "00", "2B", "0000", "0E0100", Retry, Dnum, Bnum), 0)
+    End Sub
+
     Private Sub MultiMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MultiMenuItem.Click
         Dim cnt As Short = 0
 

@@ -29,7 +29,7 @@ Public Class DisplayTextTests
         Ui.Device("converter.dev")
         Dim m = Ui.Main()
         MainDispTests.Pick(m, "SGL", "Yes", "Yes")
-        Dim c = DirectCast(Ui.Field(m, "LoadData"), ComCommand)
+        Dim c = Ui.Loaded(m)
         Assert.Equal("SGL 4-20", Text(c))
 
         Dim v = Open(m)

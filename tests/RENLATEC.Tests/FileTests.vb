@@ -1,13 +1,8 @@
 Imports RENLATEC
-Imports ComCommandCheck
 
 Public Class FileTests
 
     Private Shared ReadOnly Folder As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "files")
-
-    Private Shared Function Loaded(ByVal m As MainDisp) As ComCommand
-        Return DirectCast(Ui.Field(m, "LoadData"), ComCommand)
-    End Function
 
     Private Shared Function Save(ByVal m As MainDisp, ByVal name As String) As String
         Dim file As String = IO.Path.Combine(Folder, name)
@@ -31,7 +26,7 @@ Public Class FileTests
         Ui.Device("converter.dev")
         Dim m = Ui.Main()
         MainDispTests.Pick(m, "SGL", "Yes", "Yes")
-        Dim c = Loaded(m)
+        Dim c = Ui.Loaded(m)
         Ui.Type(m.DG_data1, 6, "2.5")                                     ' Filter time
         Ui.Type(m.DG_data2, 4, "-2.0")                                    ' Output limit low
         Dim file = Save(m, "round.SGL")
@@ -40,7 +35,7 @@ Public Class FileTests
         Ui.Type(m.DG_data2, 4, "1.0")
         Assert.Equal(70, c.Command(7).Data)
         Load(m, file)
-        c = Loaded(m)
+        c = Ui.Loaded(m)
         Assert.Equal(25, c.Command(7).Data)
         Assert.Equal(-20, c.Command(12).Data)
         Ui.Run(Sub() Assert.Equal("2.5", m.DG_data1.Rows(6).Cells(1).Value))
@@ -61,7 +56,7 @@ Public Class FileTests
                    Assert.True(m.RdB_2.Checked)
                End Sub)
         Assert.Equal("ACV", Header.TypeName2)
-        Assert.Equal(24, Loaded(m).Command.Count)
+        Assert.Equal(24, Ui.Loaded(m).Command.Count)
 
         Dim bad As String = IO.Path.Combine(Folder, "bad.SGL")
         IO.File.WriteAllLines(bad, {"SGL,,,,,,,,,,,,", "not a command line"})

@@ -1,11 +1,6 @@
 Imports RENLATEC
-Imports ComCommandCheck
 
 Public Class MainDispTests
-
-    Private Shared Function Loaded(ByVal m As MainDisp) As ComCommand
-        Return DirectCast(Ui.Field(m, "LoadData"), ComCommand)
-    End Function
 
     ''' <summary>
     ''' Selects a model in Cmb_1 as a user does and answers the two questions. A model already
@@ -27,7 +22,7 @@ Public Class MainDispTests
         Ui.Run(Sub()
                    Assert.True(m.Visible)
                    Assert.Equal(Header.TypeName2, m.Cmb_1.SelectedItem)
-                   Assert.Equal(Loaded(m).Command(0).Name, m.DG_data1.Rows(0).Cells(0).Value)
+                   Assert.Equal(Ui.Loaded(m).Command(0).Name, m.DG_data1.Rows(0).Cells(0).Value)
                End Sub)
     End Sub
 
@@ -37,7 +32,7 @@ Public Class MainDispTests
         Pick(m, "SGL", "Yes", "Yes")
         Ui.Run(Sub()
                    Assert.Equal("SGL", Header.TypeName2)
-                   Assert.Equal("Table X01", Loaded(m).Command(21).Name)
+                   Assert.Equal("Table X01", Ui.Loaded(m).Command(21).Name)
                    Assert.Equal(2, m.TabControl1.TabCount)
                    Assert.True(m.Btn_02.Visible)
                End Sub)
@@ -45,7 +40,7 @@ Public Class MainDispTests
         Ui.Run(Sub()
                    Assert.Equal("SGL", Header.TypeName2)
                    Assert.Equal("SGL", m.Cmb_1.SelectedItem)
-                   Assert.Equal(79, Loaded(m).Command.Count)
+                   Assert.Equal(79, Ui.Loaded(m).Command.Count)
                End Sub)
         Ui.Answers.Enqueue("Yes")
         Ui.Answers.Enqueue("Yes")
@@ -54,7 +49,7 @@ Public Class MainDispTests
         Ui.Run(Sub()
                    Assert.Equal("ACV", Header.TypeName2)
                    Assert.Equal(New Object() {"ACV"}, m.Cmb_1.Items.Cast(Of Object).ToArray)
-                   Assert.Equal(24, Loaded(m).Command.Count)
+                   Assert.Equal(24, Ui.Loaded(m).Command.Count)
                    Assert.Equal(1, m.TabControl1.TabCount)
                    Assert.False(m.Btn_02.Visible)
                End Sub)
@@ -70,7 +65,7 @@ Public Class MainDispTests
     Public Sub EditsAreLimitedAndDependentLimitsFollow()
         Dim m = Ui.Main()
         Pick(m, "SGL", "Yes", "Yes")
-        Dim c = Loaded(m)
+        Dim c = Ui.Loaded(m)
         Ui.Shown.Clear()
         Ui.Type(m.DG_data1, 6, "25")                               ' Filter time, 0.0 to 9.9
         Assert.Equal(99, c.Command(7).Data)

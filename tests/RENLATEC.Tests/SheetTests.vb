@@ -1,5 +1,4 @@
 Imports RENLATEC
-Imports ComCommandCheck
 
 Public Class SheetTests
 
@@ -14,7 +13,7 @@ Public Class SheetTests
         Ui.Device("converter.dev")
         Dim m = Ui.Main()
         MainDispTests.Pick(m, "SGL", "Yes", "Yes")
-        Dim c = DirectCast(Ui.Field(m, "LoadData"), ComCommand)
+        Dim c = Ui.Loaded(m)
         Ui.Type(m.DG_data1, 6, "1.5")                                     ' Filter time
         Dim f = Sheet(m)
         Dim rows = f.DataSet1.DataTable1

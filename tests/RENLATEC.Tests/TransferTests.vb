@@ -3,10 +3,6 @@ Imports ComCommandCheck
 
 Public Class TransferTests
 
-    Private Shared Function Loaded(ByVal m As MainDisp) As ComCommand
-        Return DirectCast(Ui.Field(m, "LoadData"), ComCommand)
-    End Function
-
     Private Shared Sub Upload(ByVal m As MainDisp)
         Ui.Answers.Enqueue("No")                                          ' do not save first
         Ui.Run(Sub() m.ToolStripUpload.PerformClick())
@@ -19,7 +15,7 @@ Public Class TransferTests
         Dim m = Ui.Main()
         MainDispTests.Pick(m, "SGF", "Yes", "Yes")
         Upload(m)
-        Dim c = Loaded(m)
+        Dim c = Ui.Loaded(m)
         Ui.Run(Sub()
                    Assert.Equal("SGL", m.Cmb_1.SelectedItem)
                    Assert.Equal("SGL", Header.TypeName2)
@@ -30,22 +26,15 @@ Public Class TransferTests
                    Assert.Equal("0.0", m.DG_data2.Rows(2).Cells(1).Value)         ' 0022 with 0021's decimals
                    Assert.Equal("6", m.DG_data3.Rows(2).Cells(1).Value)           ' 0062
                End Sub)
-        For Each cmd In c.Command
-            Dim word = device.Register(Convert.ToInt32(cmd.Address, 16))
-            Assert.Equal(If(word > &H7FFF, word - &H10000, word), cmd.Data)
-        Next
+        AssertDeviceHolds(device, c)
 
-        DeviceStandIn_DetachAll()
+        TalvilioComm_V203.DeviceStandIn.DetachAll()
         c.Command(7).Data = 42
         Ui.Shown.Clear()
         Upload(m)
         Assert.NotEmpty(Ui.Shown)
         Assert.Equal(42, c.Command(7).Data)
-        Assert.Equal(79, Loaded(m).Command.Count)
-    End Sub
-
-    Private Shared Sub DeviceStandIn_DetachAll()
-        TalvilioComm_V203.DeviceStandIn.DetachAll()
+        Assert.Equal(79, Ui.Loaded(m).Command.Count)
     End Sub
 
     Private Shared Sub Download(ByVal m As MainDisp)
@@ -71,7 +60,7 @@ Public Class TransferTests
         Download(m)
         Assert.Equal(35, device.Register(&H17))
         Assert.Equal(1000, device.Register(&H25))
-        AssertDeviceHolds(device, Loaded(m))
+        AssertDeviceHolds(device, Ui.Loaded(m))
     End Sub
 
     <Fact>
@@ -83,7 +72,7 @@ Public Class TransferTests
         Ui.Shown.Clear()
         Download(m)
         Assert.Equal({Global.RENLATEC.My.Resources.msgbox013}, Ui.Shown)
-        AssertDeviceHolds(alarm, Loaded(m))
+        AssertDeviceHolds(alarm, Ui.Loaded(m))
 
         Dim pulse = Ui.Device("pulse.dev")
         Ui.Shown.Clear()

@@ -65,6 +65,11 @@ Public Module Ui
         Return target.GetType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(target, args)
     End Function
 
+    ''' <summary>The commands of the model that the main window has loaded.</summary>
+    Public Function Loaded(ByVal m As MainDisp) As ComCommandCheck.ComCommand
+        Return DirectCast(Field(m, "LoadData"), ComCommandCheck.ComCommand)
+    End Function
+
     ''' <summary>A private field of the program.</summary>
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(target)

@@ -1,19 +1,13 @@
 ' Stand-in for the TalvilioComm_V203 comm library, written for this project from its callers; not the original library.
-Option Strict On
-Option Explicit On
-
-Imports System.Diagnostics
+Imports System.Collections.Generic
 Imports System.Text
 Imports System.Threading
 
 Namespace TalvilioComm_V203
 
     ''' <summary>
-    ''' The serial port object of RENLATEC (Header.SGCom). No real serial line is used: a request
-    ''' goes to the DeviceStandIn attached to the port name, inside this process. The line settings
-    ''' (BaudRate, DataBit, Parity, StopBit) are only stored.
-    ''' Thread safety: exchanges on one instance run one at a time; PortOpen and PortClose may be
-    ''' called from any thread, and PortClose cuts short an exchange that is waiting.
+    ''' The serial port object (Header.SGCom). RWcomm sends Modbus RTU frames to the device on Port;
+    ''' the line is inside this process (DeviceStandIn), so the line settings are only stored.
     ''' </summary>
     Public Class STDComm
 
@@ -21,163 +15,108 @@ Namespace TalvilioComm_V203
             SGP01MLink
         End Enum
 
-        ''' <summary>Port name, e.g. "COM1". A change takes effect at the next PortOpen.</summary>
         Public Property Port As String
-        ''' <summary>Stored only, e.g. "38400".</summary>
-        Public Property BaudRate As String = "38400"
-        ''' <summary>Stored only, e.g. "8".</summary>
-        Public Property DataBit As String = "8"
-        ''' <summary>0 even, 1 odd, 2 none. Stored only.</summary>
-        Public Property Parity As Integer = 1
-        ''' <summary>Stored only.</summary>
-        Public Property StopBit As Integer = 1
+        Public Property BaudRate As String
+        Public Property DataBit As String
+        ''' <summary>0 even, 1 odd, 2 none.</summary>
+        Public Property Parity As Integer
+        Public Property StopBit As Integer
         ''' <summary>Milliseconds to wait for a reply, per attempt.</summary>
         Public Property TimeOut As Integer = 400
-        ''' <summary>Milliseconds to wait before each transmission.</summary>
+        ''' <summary>Milliseconds to wait before each request.</summary>
         Public Property Sendwait As Integer
-        Public Property SelectProtocol As Protocol = Protocol.SGP01MLink
-        ''' <summary>Stored only.</summary>
+        Public Property SelectProtocol As Protocol
         Public Property ComMsgCheck As Boolean
-        ''' <summary>Stored only.</summary>
         Public Property EventsCheck As Boolean
-
-        ''' <summary>
-        ''' The last reply of RWcomm as uppercase hex (2 digits per byte, CRC included), or Nothing
-        ''' when RWcomm got no valid reply. A field, because the program passes it ByRef.
-        ''' </summary>
+        ''' <summary>The last reply as hex text, two digits a byte, or Nothing.</summary>
         Public OutputBuffer As String
 
-        Private ReadOnly _state As New Object()    ' guards _openPort and _session; Monitor.Wait target
-        Private ReadOnly _exchange As New Object() ' one request/reply exchange at a time
-        Private _openPort As String                ' Nothing while closed
-        Private _session As Integer                ' changes at every open and close
+        Private _openPort As String
 
-        ''' <summary>
-        ''' Opens the port named by Port: True for any non-empty name (a port with no device opens
-        ''' too, but never answers), False for an empty name. Opening an open port is allowed.
-        ''' </summary>
+        ''' <summary>Opens Port; a port with nothing on it opens too, but never answers.</summary>
         Public Function PortOpen() As Boolean
-            Dim name As String = If(Port, "").Trim()
-            If name.Length = 0 Then Return False
-            DeviceStandIn.LoadEnvironmentDevice()
-            SyncLock _state
-                If Not String.Equals(_openPort, name, StringComparison.OrdinalIgnoreCase) Then
-                    _openPort = name
-                    _session += 1
-                    Monitor.PulseAll(_state)
-                End If
-            End SyncLock
-            Return True
+            _openPort = Port
+            Return Not String.IsNullOrEmpty(Port)
         End Function
 
-        ''' <summary>Closes the port; does nothing when it is closed.</summary>
         Public Sub PortClose()
-            SyncLock _state
-                If _openPort IsNot Nothing Then
-                    _openPort = Nothing
-                    _session += 1
-                    Monitor.PulseAll(_state)
-                End If
-            End SyncLock
+            _openPort = Nothing
         End Sub
 
-        ''' <summary>Nothing is buffered between exchanges, so there is nothing to clear.</summary>
+        ''' <summary>Nothing is kept between exchanges.</summary>
         Public Sub RecvBufClear()
         End Sub
 
-        ''' <summary>Nothing is buffered between exchanges, so there is nothing to clear.</summary>
         Public Sub SendBufClear()
         End Sub
 
         ''' <summary>
-        ''' Sends one Modbus RTU request (see ModbusFrame.Request; Subadr is not part of it) and
-        ''' returns the reply frame, CRC included, one Char per byte (ChrW(b)), also setting
-        ''' OutputBuffer to its hex text. An exception reply (function Or 80H) is a valid reply.
-        ''' Up to retn attempts (at least one), each after Sendwait ms; an attempt without a valid
-        ''' reply (right address, function and CRC) waits TimeOut ms. A closed port is opened first,
-        ''' as PortOpen does, and left open. Returns Nothing, with OutputBuffer Nothing, when no valid
-        ''' reply came, at once when Port is empty, and as soon as PortClose (or a PortOpen on another
-        ''' name) happens during a wait.
-        ''' Throws ArgumentException for malformed arguments (see ModbusFrame.Request).
+        ''' Sends a request to slave stAdr (hex) with function Commod: 03 reads Datanum words from
+        ''' CommNo, 06 writes the word Commdata at CommNo, 10 writes the Bytenum bytes of Commdata
+        ''' from CommNo, 2B sends the bytes of Commdata (Subadr is not in the frame). Tries retn times,
+        ''' each after Sendwait ms, waiting TimeOut ms for a reply with the right address and CRC.
+        ''' Returns the reply, CRC included, one Char a byte, or Nothing. A closed port is opened.
         ''' </summary>
         Public Function RWcomm(stAdr As String, Subadr As String, Commod As String, CommNo As String, Commdata As String,
                                retn As Integer, Datanum As String, Bytenum As String) As String
-            SyncLock _exchange
+            SyncLock Me
                 OutputBuffer = Nothing
-                Dim request As Byte() = ModbusFrame.Request(stAdr, Commod, CommNo, Commdata, Datanum, Bytenum)
-                DeviceStandIn.LoadEnvironmentDevice()
-
-                Dim portName As String
-                Dim session As Integer
-                SyncLock _state
-                    portName = _openPort
-                    session = _session
-                End SyncLock
-                If portName Is Nothing Then
-                    ' A closed port is opened as PortOpen would, and stays open: callers that
-                    ' believe it open (Comopenflg, ComStat bit 1) may hold a fresh STDComm (Header.Main
-                    ' reruns on a worker thread) or one closed at the end of an upload.
-                    If Not PortOpen() Then Return Nothing
-                    SyncLock _state
-                        portName = _openPort
-                        session = _session
-                    End SyncLock
-                    If portName Is Nothing Then Return Nothing
-                End If
-
+                If _openPort Is Nothing AndAlso Not PortOpen() Then Return Nothing
+                Dim hex As String = stAdr & Commod
+                Select Case Commod
+                    Case "03"
+                        hex &= CommNo & Datanum
+                    Case "06"
+                        hex &= CommNo & Commdata
+                    Case "10"
+                        hex &= CommNo & Datanum & Bytenum & Commdata
+                    Case "2B"
+                        hex &= Commdata
+                    Case Else
+                        hex &= CommNo & Commdata
+                End Select
+                Dim request As New List(Of Byte)
+                For i As Integer = 0 To hex.Length - 2 Step 2
+                    request.Add(Convert.ToByte(hex.Substring(i, 2), 16))
+                Next
+                AddCrc(request)
                 For attempt As Integer = 1 To Math.Max(1, retn)
-                    If Not Pause(Sendwait, session) Then Return Nothing
-                    Dim reply As Byte() = DeviceStandIn.Exchange(portName, request)
-                    If IsValidReply(request, reply) Then
-                        OutputBuffer = ModbusFrame.ToHex(reply)
-                        Dim chars As New StringBuilder(reply.Length)
+                    Thread.Sleep(Sendwait)
+                    Dim reply As Byte() = DeviceStandIn.Exchange(_openPort, request.ToArray)
+                    If reply IsNot Nothing AndAlso reply(0) = request(0) AndAlso CrcOf(reply, reply.Length - 2) = reply(reply.Length - 2) + reply(reply.Length - 1) * 256 Then
+                        Dim chars As New StringBuilder
+                        Dim text As New StringBuilder
                         For Each b As Byte In reply
                             chars.Append(ChrW(b))
+                            text.Append(b.ToString("X2"))
                         Next
-                        Return chars.ToString()
+                        OutputBuffer = text.ToString
+                        Return chars.ToString
                     End If
-                    If Not Pause(TimeOut, session) Then Return Nothing
+                    Thread.Sleep(TimeOut)
                 Next
                 Return Nothing
             End SyncLock
         End Function
 
-        ''' <summary>
-        ''' Waits ms milliseconds. False (at once or as soon as it happens) when the port is closed
-        ''' or reopened after the exchange began.
-        ''' </summary>
-        Private Function Pause(ms As Integer, session As Integer) As Boolean
-            Dim clock As Stopwatch = Stopwatch.StartNew()
-            SyncLock _state
-                Do
-                    If _openPort Is Nothing OrElse _session <> session Then Return False
-                    Dim left As Long = ms - clock.ElapsedMilliseconds
-                    If left <= 0 Then Return True
-                    Monitor.Wait(_state, CInt(left))
-                Loop
-            End SyncLock
+        ''' <summary>CRC-16 of Modbus (polynomial A001H, start FFFFH) of the first count bytes.</summary>
+        Friend Shared Function CrcOf(frame As IList(Of Byte), count As Integer) As Integer
+            Dim crc As Integer = &HFFFF
+            For i As Integer = 0 To count - 1
+                crc = crc Xor frame(i)
+                For bit As Integer = 1 To 8
+                    crc = If((crc And 1) = 1, (crc >> 1) Xor &HA001, crc >> 1)
+                Next
+            Next
+            Return crc
         End Function
 
-        ''' <summary>
-        ''' A whole reply: same address, same function (or the exception form), right CRC, and the
-        ''' length its function implies (5 for an exception, 5 + byte count for 03/04, 8 for 06/10).
-        ''' </summary>
-        Private Shared Function IsValidReply(request As Byte(), reply As Byte()) As Boolean
-            If reply Is Nothing OrElse reply.Length < 5 Then Return False
-            If Not ModbusFrame.CrcOk(reply) Then Return False
-            If reply(0) <> request(0) Then Return False
-            If reply(1) = (request(1) Or &H80) Then Return reply.Length = 5
-            If reply(1) <> request(1) Then Return False
-            Select Case reply(1)
-                Case &H3, &H4
-                    Return reply.Length = 5 + reply(2)
-                Case &H6, &H10
-                    Return reply.Length = 8
-                Case Else
-                    Return True
-            End Select
-        End Function
-
+        ''' <summary>Appends the CRC, low byte first.</summary>
+        Friend Shared Sub AddCrc(frame As List(Of Byte))
+            Dim crc As Integer = CrcOf(frame, frame.Count)
+            frame.Add(CByte(crc And &HFF))
+            frame.Add(CByte(crc >> 8))
+        End Sub
     End Class
 
 End Namespace

@@ -52,7 +52,11 @@ Public Class MonitorTests
 
             Dim m = Ui.Main()
             Ui.Answers.Enqueue("No")
-            Ui.Run(Sub() m.ToolStripUpload.PerformClick())                    ' pauses and resumes the monitor
+            Ui.Run(Sub() m.ToolStripUpload.PerformClick())                ' pauses and resumes the monitor
+            Ui.Settle()
+            Assert.Equal(1, Header.MonState)
+            Ui.Answers.Enqueue("Yes")
+            Ui.Run(Sub() m.ToolStripDownload.PerformClick())              ' and so does download
             Ui.Settle()
             Assert.Equal(1, Header.MonState)
             device.Register(&HB0) = 4321

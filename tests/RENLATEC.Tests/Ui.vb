@@ -9,10 +9,18 @@ Imports TalvilioComm_V203
 Public Module Ui
     Public ReadOnly Shown As New List(Of String)
     Public ReadOnly Answers As New Queue(Of String)
-    Private ReadOnly Home As String = Environment.GetEnvironmentVariable("HOME")
     Private ReadOnly Marshal As Control = Start()
 
+    ''' <summary>
+    ''' Gives the test HOME the Setdata files that the installer puts there, then starts the UI
+    ''' thread.
+    ''' </summary>
     Private Function Start() As Control
+        Dim setdata As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "TALVILIO LORBEVIO", "TELRELOR-SGSH01M", "Setdata")
+        IO.Directory.CreateDirectory(setdata)
+        For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Setdata"))
+            If Not IO.File.Exists(IO.Path.Combine(setdata, IO.Path.GetFileName(f))) Then IO.File.Copy(f, IO.Path.Combine(setdata, IO.Path.GetFileName(f)))
+        Next
         Dim c As Control = Nothing
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
@@ -126,16 +134,8 @@ Public Module Ui
         Next
     End Sub
 
-    ''' <summary>
-    ''' Gives the test HOME the Setdata files that the installer puts there, and attaches the
-    ''' device stand-in of the named device file.
-    ''' </summary>
+    ''' <summary>Attaches the device stand-in of the named device file, alone on the line.</summary>
     Public Function Device(ByVal deviceFile As String) As DeviceStandIn
-        Dim setdata As String = IO.Path.Combine(Home, "TALVILIO LORBEVIO", "TELRELOR-SGSH01M", "Setdata")
-        IO.Directory.CreateDirectory(setdata)
-        For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Setdata"))
-            If Not IO.File.Exists(IO.Path.Combine(setdata, IO.Path.GetFileName(f))) Then IO.File.Copy(f, IO.Path.Combine(setdata, IO.Path.GetFileName(f)))
-        Next
         DeviceStandIn.DetachAll()
         Return DeviceStandIn.Attach(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, deviceFile))
     End Function

@@ -309,10 +309,9 @@ Partial Public Class MainDisp
                                 SelColIndex = dv.CurrentCell.RowIndex
                                 If SelColIndex > dgView(3).RowCount - 1 Then SelColIndex = dgView(3).RowCount - 1
                                 dgView(3).Focus()
-                                ' The cell is set one row lower first, then to the target row. The
-                                ' row below must exist; if it doesn't, the Catch ends the move
-                                ' with focus already in grid 3.
-                                dgView(3).CurrentCell = dgView(3).Rows(SelColIndex + 1).Cells(0)
+                                ' The cell is set one row lower first (the last row stays the
+                                ' last), then to the target row.
+                                dgView(3).CurrentCell = dgView(3).Rows(Math.Min(SelColIndex + 1, dgView(3).RowCount - 1)).Cells(0)
                                 dgView(3).CurrentCell = dgView(3).Rows(SelColIndex).Cells(0)
                             Case 1
                                 SelColIndex = dv.CurrentCell.RowIndex

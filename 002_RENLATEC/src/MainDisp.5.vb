@@ -461,15 +461,26 @@ Partial Public Class MainDisp
     ''' <summary>
     ''' Runs when RdB_1 is checked or unchecked, so it covers RdB_2 too: refills Cmb_1 for the other
     ''' family without asking, then selects its first model, which Cmb_1_SelectedIndexChanged
-    ''' confirms and loads.
+    ''' confirms and loads. It is called with its event detached, so that putting back TypeName2,
+    ''' which the new list lacks, does not ask again. When the model is not taken, the loaded
+    ''' model's family is put back as Fileload does.
     ''' </summary>
     Private Sub RdB_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         RemoveHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
         Cmb1DataChenge()
-        AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
         If Cmb_1.Items.Count > 0 Then
             Cmb_1.SelectedIndex = 0
+            Cmb_1_SelectedIndexChanged(sender, e)
         End If
+        If Cmb_1.SelectedItem <> Header.TypeName2 Then
+            RemoveHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
+            RdB_1.Checked = Header.TypeName2.StartsWith("SG")
+            RdB_2.Checked = Not RdB_1.Checked
+            Cmb1DataChenge()
+            Cmb_1.SelectedItem = Header.TypeName2
+            AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
+        End If
+        AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
     End Sub
 
 #Region "表示コンボボックス加工"

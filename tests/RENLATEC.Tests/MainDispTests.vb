@@ -122,6 +122,10 @@ Public Class MainDispTests
         Assert.Equal(2, Ui.Shown.Count)
         Assert.Equal(99, c.Command(7).Data)
         Ui.Run(Sub() Assert.Equal("-19.99 to 20.00", m.DG_data1.Rows(3).Cells(2).Value))
+        Ui.Type(m.DG_data2, 0, "0 to 10 V")                         ' Output range
+        Assert.Equal(1, c.Command(9).Data)                          ' Output decimal point follows
+        Assert.Equal(0, c.Command(19).Data)                         ' Zero adjust does not
+        Ui.Run(Sub() Assert.Equal("0.00", m.DG_data4.Rows(0).Cells(1).Value))
         Ui.Type(m.DG_data1, 0, "TC")                                ' Input type, a choice row
         Assert.Equal(1, c.Model)
         Assert.Equal(-200, c.Command(4).Data)

@@ -273,6 +273,8 @@ Public Class SubDisp_Com
             Next i
 
             ' The new values are stored before MainWork runs, so the step for state 7 sees them.
+            ' ComFile_ok is cleared, so the next good reply saves them to the file.
+            Header.ComStat = Header.ComStat And Not Header.ComCondition.ComFile_ok
             BtnOKFlg = True
             Header.Com_Setflg = True '/11/10
             Header.CommState = 7 '/11/10

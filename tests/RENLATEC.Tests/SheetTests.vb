@@ -33,7 +33,22 @@ Public Class SheetTests
 
         Ui.Run(Sub() f.Close())
         Ui.Type(m.DG_data1, 6, "4.0")
-        Assert.Equal("4.0", Sheet(m).DataSet1.DataTable1.Rows.Cast(Of DataSet1.DataTable1Row).First(Function(r) r.ParaName = "Filter time").ParaSet)
-        Ui.Run(Sub() Header.f.Close())
+        Ui.Type(m.DG_data2, 1, "XXX. X")                                  ' Output decimal point
+        Ui.Type(m.DG_data2, 3, "55.5")                                    ' Output 100%
+        rows = Sheet(m).DataSet1.DataTable1
+        Assert.Equal("4.0", value("Filter time"))
+        Assert.Equal("55.5", value("Output 100%"))
+        Ui.Run(Sub()
+                   Assert.Equal(m.DG_data2.Rows(2).Cells(1).Value, value("Output 0%"))
+                   Header.f.Close()
+               End Sub)
+
+        MainDispTests.Pick(m, "SGAL-xx3x", "Yes", "Yes")
+        rows = Sheet(m).DataSet1.DataTable1
+        Ui.Run(Sub()
+                   Assert.Equal("0.10", value("Alarm 1 hysteresis"))       ' decimals of "Decimal point"
+                   Assert.Equal(m.DG_data2.Rows(3).Cells(1).Value, value("Alarm 1 hysteresis"))
+                   Header.f.Close()
+               End Sub)
     End Sub
 End Class

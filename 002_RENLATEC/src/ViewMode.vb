@@ -210,10 +210,6 @@ Public Class ViewMode
                                     End If
                             End Select
                         Case Else
-                            ' Lower column 3 is never cleared here, so typing there adds beside an
-                            ' existing character instead of replacing it.
-                            If rows = 1 And column = 3 Then
-                            Else
                                 ' 65 to 90 are Keys.A to Keys.Z, 48 to 57 Keys.D0 to Keys.D9, 96
                                 ' to 105 Keys.NumPad0 to Keys.NumPad9. Clearing on the key press
                                 ' happens before the character is inserted.
@@ -230,7 +226,6 @@ Public Class ViewMode
                                 If e.KeyCode = Keys.Space Or e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.Divide Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.OemPeriod Or e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.OemQuestion Then
                                     tbBox(rows).Data(column).Text = ""
                                 End If
-                            End If
                     End Select
                     Return
                 End If

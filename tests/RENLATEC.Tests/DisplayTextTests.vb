@@ -59,6 +59,17 @@ Public Class DisplayTextTests
         Ui.Run(Sub() m.ToolStripUpload.PerformClick())                    ' follows the upload
         Ui.Settle()
         Assert.Equal("SGL1 123", Boxes(v))
+        Ui.Run(Sub()
+                   v.tbDown0.Focus()                                   ' the lower-right box, "3"
+                   v.tbDown0.SelectionStart = 1
+                   For Each key In {Message.Create(v.tbDown0.Handle, &H100, New IntPtr(Keys.D4), IntPtr.Zero), Message.Create(v.tbDown0.Handle, &H102, New IntPtr(AscW("4"c)), IntPtr.Zero)}
+                       Ui.Invoke(v.tbDown0, "WndProc", key)            ' WM_KEYDOWN, WM_CHAR: typing "4"
+                   Next
+               End Sub)
+        Ui.Settle()
+        Assert.Equal("SGL1 124", Boxes(v))
         Ui.Run(Sub() v.Button1.PerformClick())
+        Ui.Settle()
+        Assert.Equal("SGL1 124", Text(c))
     End Sub
 End Class

@@ -1615,14 +1615,13 @@ Err:     '2
                 'データ読込等 変換器関連
                 '----------------------------------------------------------------------
 
+                MainDisp.Status1Check()
                 If (ComStat And (ComCondition.Device_ok Or
                     ComCondition.Response_ok Or
                     ComCondition.ComFile_ok)) = (ComCondition.Device_ok Or
                                                     ComCondition.Response_ok Or
                                                     ComCondition.ComFile_ok) Then
-                    MainDisp.Status1Check()
                 Else
-                    MainDisp.Status1Check()
                     MsgBox(My.Resources.msgbox006 & vbNewLine & My.Resources.msgbox007)
                 End If
         End Select

@@ -15,7 +15,7 @@ Public Class ComSettingsTests
     Public Sub OkReconnectsAndTheSettingsLast()
         Ui.Device("converter.dev")
         Dim m = Ui.Main()
-        Dim file = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "TALVILIO LORBEVIO", "TELRELOR-SGSH01M", "Setdata", "ComData.dt")
+        Dim file = IO.Path.Combine(Ui.Setdata, Header.ComFile)
         Dim before = IO.File.ReadAllText(file)
         Dim d = Dialog(m)
         Ui.Shown.Clear()

@@ -9,6 +9,8 @@ Imports TalvilioComm_V203
 Public Module Ui
     Public ReadOnly Shown As New List(Of String)
     Public ReadOnly Answers As New Queue(Of String)
+    ''' <summary>The Setdata folder of the test HOME, where the program keeps ComData.dt.</summary>
+    Public ReadOnly Setdata As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "TALVILIO LORBEVIO", "TELRELOR-SGSH01M", "Setdata")
     Private ReadOnly Marshal As Control = Start()
 
     ''' <summary>
@@ -16,10 +18,9 @@ Public Module Ui
     ''' thread.
     ''' </summary>
     Private Function Start() As Control
-        Dim setdata As String = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "TALVILIO LORBEVIO", "TELRELOR-SGSH01M", "Setdata")
-        IO.Directory.CreateDirectory(setdata)
+        IO.Directory.CreateDirectory(Setdata)
         For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Setdata"))
-            If Not IO.File.Exists(IO.Path.Combine(setdata, IO.Path.GetFileName(f))) Then IO.File.Copy(f, IO.Path.Combine(setdata, IO.Path.GetFileName(f)))
+            If Not IO.File.Exists(IO.Path.Combine(Setdata, IO.Path.GetFileName(f))) Then IO.File.Copy(f, IO.Path.Combine(Setdata, IO.Path.GetFileName(f)))
         Next
         Dim c As Control = Nothing
         Dim ready As New ManualResetEvent(False)

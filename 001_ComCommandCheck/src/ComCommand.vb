@@ -430,6 +430,7 @@ Public Class ComCommand
         Dim Upper_Deg_C As Integer
         Dim Under_Deg_F As Integer
         Dim Upper_Deg_F As Integer
+        Dim lp As IO.StreamReader = Nothing
         Try
             ' Input_C_Data collects upper-limit rows and Input_F_Data under-limit rows; they end
             ' up in UpperLimitItem and UnderLimitItem.
@@ -443,7 +444,7 @@ Public Class ComCommand
             tmp = ""
             ModeNo = 0
             LineIndex = 0
-            Dim lp As New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
+            lp = New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
             Dim line As String
             ModeNumber = 0
             ' The first line is read and discarded as a header.
@@ -536,6 +537,7 @@ Public Class ComCommand
                 LineIndex = 0
             End While
         Catch ex As Exception
+            If lp IsNot Nothing Then lp.Close()
         End Try
     End Sub
     ''' <summary>
@@ -543,6 +545,7 @@ Public Class ComCommand
     ''' </summary>
     ''' <param name="Path">ファイル名</param>
     Private Sub InputTypeRead(ByVal Path As String)
+        Dim lp As IO.StreamReader = Nothing
         Try
             ' This file follows the same rules as LimitDataRead: header skipped, a 51-row buffer
             ' per model, models numbered from 0 in order. Its fields are model, under and upper,
@@ -557,7 +560,7 @@ Public Class ComCommand
             Dim Value As Integer = 0
             Dim i As Integer = 0
             Dim Check As Boolean = False
-            Dim lp As New IO.StreamReader(Path)
+            lp = New IO.StreamReader(Path)
             Dim line As String
             Dim Limit As Input
             line = lp.ReadLine
@@ -608,6 +611,7 @@ Public Class ComCommand
                 Value += 1
             End While
         Catch ex As Exception
+            If lp IsNot Nothing Then lp.Close()
             Exit Sub
         End Try
     End Sub
@@ -617,6 +621,7 @@ Public Class ComCommand
     ''' <param name="FileName">ファイル名</param>
     ''' <returns>ファイルが存在するかどうか</returns>
     Function FileRead(ByVal FileName As String) As Boolean
+        Dim lp As IO.StreamReader = Nothing
         Try
             Dim Name As String = ""
             Dim JP_Name As String = ""
@@ -634,7 +639,7 @@ Public Class ComCommand
             Dim setting As String = ""
             Dim Line_Count As Integer = 0
             Dim Degree As Integer = 0
-            Dim lp As New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
+            lp = New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
             Dim LineIndex As Integer = 0
             Dim LineNumber As Integer = 0
             Dim line As String
@@ -646,6 +651,7 @@ Public Class ComCommand
                     For Each a In Command
                         Line_Count += 1
                     Next
+                    _Num = Line_Count
                     lp.Close()
                     Return True
                 End If
@@ -743,6 +749,7 @@ Public Class ComCommand
                 setting = ""
             End While
         Catch ex As Exception
+            If lp IsNot Nothing Then lp.Close()
             Return False
         End Try
         Return True
@@ -803,7 +810,7 @@ Public Class ComCommand
                             Case 0, 3
                                 Return 9999
                             Case Else
-                                If Point = 1 Then
+                                If Point2 = 1 Then
                                     If Unit = 0 Then
                                         Return UpperLimitItem.Item(Model)(InputRange).Input_Deg_C
                                     Else
@@ -932,7 +939,7 @@ Public Class ComCommand
                             Case 0, 3
                                 Return -1999
                             Case Else
-                                If Point = 1 Then
+                                If Point2 = 1 Then
                                     If Unit = 0 Then
                                         Return UnderLimitItem.Item(Model)(InputRange).Input_Deg_C
                                     Else

@@ -13,7 +13,7 @@ Public Class ComCommandTests
     <Fact>
     Public Sub FileReadTakesCommandsAndRefusesMalformedLine()
         Dim c = Load()
-        Assert.Equal(7, c.Command.Count)
+        Assert.Equal(9, c.Command.Count)
         Dim zero = c.Command(6)
         Assert.Equal("Zero", zero.Name)
         Assert.Equal("0010", zero.Address)
@@ -61,6 +61,10 @@ Public Class ComCommandTests
         c.Command(3).Data = 1                       ' decimal point
         Assert.Equal(320, c.Command(4).Data)
         Assert.Equal(2120, c.Command(5).Data)
+        ' The second output's pair follows Point2, still 0, and so do its bounds.
+        Assert.Equal(212, c.Command(8).Data)
+        Assert.Equal(c.Command(8).Data, c.UpperLimit(8))
+        Assert.Equal(c.Command(7).Data, c.UnderLimit(7))
         c.Command(0).Data = 0                       ' model 0: range back to 0, point 2
         Assert.Equal(0, c.InputRange)
         Assert.Equal(0, c.Command(1).Data)

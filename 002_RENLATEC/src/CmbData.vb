@@ -23,6 +23,7 @@ Public Class CmbData
     End Sub
 
     Private Function DataRead(ByVal FileName As String) As Boolean
+        Dim fs As System.IO.StreamReader = Nothing
         Try
 
             Dim Item(100) As ComboData
@@ -35,7 +36,7 @@ Public Class CmbData
             Dim CNT_NO As Integer = 0
 
             ' The file must be Shift_JIS encoded, or the Japanese labels will be garbled.
-            Dim fs As New System.IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
+            fs = New System.IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
 
             Dim SBuf As String
             Dim i As Integer = 0
@@ -130,6 +131,7 @@ Public Class CmbData
 
         Catch ex As Exception
 
+            If fs IsNot Nothing Then fs.Close()
             Return False
 
         End Try

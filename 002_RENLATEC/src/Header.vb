@@ -564,7 +564,7 @@ Module Header
 
     Public Data_Set As String
 
-    Public msg4(4) As String                 ''レポートデータシート出力用文字列変数
+    Public msg4(5) As String                 ''レポートデータシート出力用文字列変数
 
     Public Input_Name As String
 
@@ -1174,7 +1174,7 @@ Err:     '2
                         ComStat = ComStat Or (ComCondition.Device_ok Or ComCondition.Response_ok)   '2016.03.02
 
                     Case Else
-                        MonComErr = MonComErr And &H20S
+                        MonComErr = MonComErr Or &H20S
                         If (ComStat And ComCondition.ComFile_ok) <> ComCondition.ComFile_ok Then   '2011.05.12
                             ComStat = 0
                         End If
@@ -1246,7 +1246,7 @@ Err:     '2
                     Case "2B"   '2016.10.25
                         datashori(SGCom.OutputBuffer)
                     Case Else
-                        MonComErr = MonComErr And &H20S
+                        MonComErr = MonComErr Or &H20S
                         ComStat = 0
 
                         If Comopenflg = True Then

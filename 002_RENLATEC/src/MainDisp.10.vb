@@ -230,6 +230,18 @@ Partial Public Class MainDisp
                     Case Else
                         Header.Data_Set = k.ToString
                 End Select
+            ' Six characters are a minus sign and five digits: -12345 with j=2 gives -123.45.
+            Case 6
+                Select Case j
+                    Case 1
+                        Header.Data_Set = Header.msg4(0) & Header.msg4(1) & Header.msg4(2) & Header.msg4(3) & Header.msg4(4) & "." & Header.msg4(5)
+                    Case 2
+                        Header.Data_Set = Header.msg4(0) & Header.msg4(1) & Header.msg4(2) & Header.msg4(3) & "." & Header.msg4(4) & Header.msg4(5)
+                    Case 3
+                        Header.Data_Set = Header.msg4(0) & Header.msg4(1) & Header.msg4(2) & "." & Header.msg4(3) & Header.msg4(4) & Header.msg4(5)
+                    Case Else
+                        Header.Data_Set = k.ToString
+                End Select
             ' This branch covers a single digit: 7 with j=1 gives 0.7, and with j=3 gives 0.007.
             Case Else
                 Select Case j

@@ -122,17 +122,18 @@ Partial Public Class MainDisp
                     MyFontEmpty = MyFont
                     myGraphics = Ctrl.CreateGraphics()
                     ' The padding spaces plus 35 px keep a margin around the text. The font drops
-                    ' 0.1 pt at a time until the text fits the client width.
+                    ' 0.1 pt at a time until the text fits the client width, or it is down to 1 pt.
                     strText = Ctrl.Text & "    "
 
                     addW = 35
 
                     addW = myGraphics.MeasureString(strText, MyFontEmpty).Width
                     addW = addW + 35
-                    Do While addW > Ctrl.ClientSize.Width
+                    Do While addW > Ctrl.ClientSize.Width And sizeFont > 1
 
                         sizeFont = sizeFont - 0.1
 
+                        MyFont.Dispose()
                         MyFont = New Font(Header.MainFrm(I).FontName, sizeFont, Header.MainFrm(I).FontStyle)
                         MyFontEmpty = MyFont
 
@@ -153,10 +154,11 @@ Partial Public Class MainDisp
                     Else
                     End If
 
-                    Do While addW > Ctrl.ClientSize.Height
+                    Do While addW > Ctrl.ClientSize.Height And sizeFont > 1
 
                         sizeFont = sizeFont - 0.1
 
+                        MyFont.Dispose()
                         MyFont = New Font(Header.MainFrm(I).FontName, sizeFont, Header.MainFrm(I).FontStyle)
                         MyFontEmpty = MyFont
                         addW = myGraphics.MeasureString(strText, MyFontEmpty).Height
@@ -172,6 +174,7 @@ Partial Public Class MainDisp
                     ' The font is applied only after both fitting loops, so it satisfies width and
                     ' height.
                     Ctrl.Font = MyFont
+                    myGraphics.Dispose()
 
                     setFlg = False
 
@@ -276,10 +279,11 @@ Partial Public Class MainDisp
                                             addW = addW + 15
 
                                             If Ctrl_3.Name.Substring(0, 7) = "DG_data" Then
-                                                Do While addW > (dgView(iDg).Columns(2).Width)
+                                                Do While addW > (dgView(iDg).Columns(2).Width) And sizeFont > 1
 
                                                     sizeFont = sizeFont - 0.1
 
+                                                    MyFont.Dispose()
                                                     MyFont = New Font(Header.MainFrm_HasChi2(I).FontName, sizeFont, Header.MainFrm_HasChi2(I).FontStyle)
                                                     MyFontEmpty = MyFont
 
@@ -293,6 +297,7 @@ Partial Public Class MainDisp
                                             ' Non-grid controls take the scaled font with only the
                                             ' 3-point floor.
                                             Ctrl_3.Font = MyFontEmpty
+                                            myGraphics.Dispose()
 
                                         End With
                                     Next Ctrl_3
@@ -319,9 +324,8 @@ Partial Public Class MainDisp
 
         '****** 実行結果用Timerの処理負荷測定 ******
         sw.Stop()
-        ' Elapsed.Milliseconds is the millisecond component, not the total time. x_scale is
-        ' recomputed from the form width on the next call.
-        If sw.Elapsed.Milliseconds > 5 Then               '5msec以上なら描画に時間がかかりすぎていると判定する処理とする
+        ' x_scale is recomputed from the form width on the next call.
+        If sw.Elapsed.TotalMilliseconds > 5 Then               '5msec以上なら描画に時間がかかりすぎていると判定する処理とする
             Header.x_scale = Header.x_scale + 1
         End If
 

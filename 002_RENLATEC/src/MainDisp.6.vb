@@ -323,7 +323,7 @@ Partial Public Class MainDisp
                 End If
                 item.Data = degValue
                 If DegPointFlag = True Then '度小数表示時
-                    dgView(item.Format).Item(1, y).Value = (degValue / 60 + (degValue Mod 60) / 100).ToString("#0.00")
+                    dgView(item.Format).Item(1, y).Value = (Math.Floor(degValue / 60) + (degValue Mod 60) / 100).ToString("#0.00")
                 Else
                     dgView(item.Format).Item(1, y).Value = (item.Data / (10 ^ FPoint)).ToString(DegPoint)
                 End If

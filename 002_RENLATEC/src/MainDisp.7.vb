@@ -110,6 +110,10 @@ Partial Public Class MainDisp
                     MsgBox(My.Resources.msgbox039 + Chr(13) + Chr(10) + My.Resources.msgbox009, _
                                    MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, My.Resources.msg003)
                     ComStat = ComStat And (Not ComStatus.STS_CTU)
+                    If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
+                        MonState = MonitorState.MON_STA
+                        SubDisp_Monitor.ReadTimer.Start()
+                    End If
                     Exit Sub
                 Else
                     Comopenflg = True
@@ -122,6 +126,10 @@ Partial Public Class MainDisp
                     MsgBox(My.Resources.msgbox039 + Chr(13) + Chr(10) + My.Resources.msgbox009, _
                                    MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, My.Resources.msg003)
                     ComStat = ComStat And (Not ComStatus.STS_CTU)
+                    If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
+                        MonState = MonitorState.MON_STA
+                        SubDisp_Monitor.ReadTimer.Start()
+                    End If
                     Exit Sub
                 Else
                     Comopenflg = True
@@ -153,6 +161,10 @@ Partial Public Class MainDisp
                 MsgBox(My.Resources.msgbox039 + Chr(13) + Chr(10) + My.Resources.msgbox009, _
                                MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, My.Resources.msg003)
                 ComStat = ComStat And (Not ComStatus.STS_CTU)
+                If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
+                    MonState = MonitorState.MON_STA
+                    SubDisp_Monitor.ReadTimer.Start()
+                End If
                 Exit Sub
             Else
 
@@ -411,11 +423,10 @@ Partial Public Class MainDisp
                                     Case eModeid.Displaycmd
                                         '03H
                                         num = 10
-                                    ' In the Debug file these modes leave num at the value of the
-                                    ' previous block.
                                     Case eModeid.LinearCurve, eModeid.TrendData
                                         '04H
                                         '05H
+                                        num = 25
                                     Case eModeid.ZeroScaling
                                         '06H
                                         num = 8

@@ -184,6 +184,7 @@ Partial Public Class MainDisp
                             ' passes are made. The loop stops once two passes in a row end with
                             ' the same count.
                             If Down_ErrCount <> 0 Then
+                                Down_ErrCount_old = 0
                                 For j = 0 To 4 'エラー回数
                                     download_Sub()
                                     '最新データまで読み込んだ場合
@@ -423,8 +424,8 @@ Partial Public Class MainDisp
             End Try
             ' The second reply byte is the echoed function code. The 8x codes below are the same
             ' codes with bit 0x80 set, an exception reply, and their third byte is the exception
-            ' code.
-            Dim ansF As String = ans3.Substring(2, 2)
+            ' code. An empty or one-byte reply gives "".
+            Dim ansF As String = Mid(ans3, 3, 2)
             Select Case ansF
                 Case "", " "
                     WaitDisp.Close()
@@ -444,7 +445,7 @@ Partial Public Class MainDisp
                     ReadCom(ans, SetNo)
 
                 Case "83", "86", "90", "84", "88", "AB"
-                    Dim ansF2 As String = ans3.Substring(4, 2)
+                    Dim ansF2 As String = Mid(ans3, 5, 2)
 
                     Select Case ansF2
                         Case "01"
@@ -486,14 +487,14 @@ Partial Public Class MainDisp
                     '読み込んだデータと比較後異なる場合反映 ACT 取得データ反映
                     If setdata(chkNo) <> readdata(chkNo) Then
                         If Item_Noneflg(chkNo) = -1 Then
+                            ' j is the block's command at address chkNo.
+                            j = LoadData.Command.FindIndex(Start_SetNo, Function(c) Val("&H" & c.Address) = chkNo) - Start_SetNo
                             LoadData.Command(Start_SetNo + j).Data = readdata(chkNo)
                             'model
                             If LoadData.Command(Start_SetNo + j).Setting = 1 Then
                                 Model_Flag = True 'type変更されてる場合
                             End If
                             GetGridData(LoadData.Command(Start_SetNo + j).Format)
-                            '反映モード
-                            j += 1
                         End If
                     End If
                 Next chkNo
@@ -528,7 +529,7 @@ Partial Public Class MainDisp
     Private Sub ToolStripFileload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripFileload.Click
         '監視中の場合
         If (ComStat And &H8) = &H8 Then
-            MsgBox(My.Resources.msgbox049, 6, My.Resources.msg003) '監視中の為、ファイル読込不可
+            MsgBox(My.Resources.msgbox049, MsgBoxStyle.Exclamation, My.Resources.msg003) '監視中の為、ファイル読込不可
         Else
             Fileload()
         End If

@@ -16,7 +16,7 @@ Partial Public Class MainDisp
     Private Sub FileLoadMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileLoadMenuItem.Click
         ' Bit 8 of ComStat is set while receiving, and loading is refused during that time.
         If (ComStat And 8) = 8 Then
-            MsgBox(My.Resources.msgbox049, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, My.Resources.msg003) ' 受信中です
+            MsgBox(My.Resources.msgbox049, MsgBoxStyle.Exclamation, My.Resources.msg003) ' 受信中です
             Exit Sub   '受信中は実行不可
         End If
 
@@ -112,6 +112,11 @@ Partial Public Class MainDisp
                         End If
 
                     Catch ex As Exception
+                        ' A file that cannot be taken is reported, and the combo's handler detached
+                        ' above is attached again.
+                        RemoveHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
+                        AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
+                        MsgBox(My.Resources.msgbox051, MsgBoxStyle.Critical, My.Resources.msg003)
                     End Try
 
                 End With
@@ -131,6 +136,7 @@ Partial Public Class MainDisp
     Private Sub Filesave()
 
         Dim saveFileDialog1 As New SaveFileDialog()
+        Dim sw As StreamWriter = Nothing
 
         Lbl_Type.Focus()
 
@@ -151,7 +157,7 @@ Partial Public Class MainDisp
 
                     ' Files are written in Shift-JIS so that JP_Name text keeps its characters.
                     ' Reading must use the same encoding.
-                    Dim sw As New StreamWriter(.FileName, False, Encoding.GetEncoding("Shift-JIS"))
+                    sw = New StreamWriter(.FileName, False, Encoding.GetEncoding("Shift-JIS"))
                     Dim outStr As New StringBuilder(LoadData.Command.Count - 1)
 
                     Dim msg As String = Nothing
@@ -192,6 +198,7 @@ Partial Public Class MainDisp
                 File_Saveflg = True
 
             Catch ex As Exception
+                If sw IsNot Nothing Then sw.Close()
                 MsgBox(My.Resources.msgbox031 + vbCrLf + My.Resources.msgbox032, MsgBoxStyle.Critical, My.Resources.msg003) ' 書込みが失敗しました    書込禁止解除が必要です
                 Exit Sub
             End Try

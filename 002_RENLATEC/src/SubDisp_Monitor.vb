@@ -117,6 +117,9 @@ Public Class SubDisp_Monitor
         ComSend_Flg = True
 
         ComSend_Flg = True
+        ' The poll step holds SGCom's lock, so the windows' writes, which take it too, do not change
+        ' Header's address fields or use the port in the middle of it.
+        SyncLock Header.SGCom
         Select Case Header.MonState
             Case 0
                 '--OFF LINE--------------------------------------------------------------------
@@ -345,6 +348,7 @@ Public Class SubDisp_Monitor
             Case 2
                 '--REMOTE----------------------------------------------------------------------
         End Select
+        End SyncLock
 
 
         ' AutoReset is False, so each tick schedules the next one here. Setting MonState to
@@ -382,10 +386,12 @@ Public Class SubDisp_Monitor
             Btn_ONOFF.BackColor = Color.Gainsboro
             Header.ComStat = Header.ComStat And Not &H8
             Header.MonStat = Header.MonStat And Not &H40
-            If Header.Comopenflg = True Then
-                Header.SGCom.PortClose()
-                Header.Comopenflg = False
-            End If
+            SyncLock Header.SGCom
+                If Header.Comopenflg = True Then
+                    Header.SGCom.PortClose()
+                    Header.Comopenflg = False
+                End If
+            End SyncLock
         Else
             e.Cancel = True
         End If
@@ -480,10 +486,12 @@ Public Class SubDisp_Monitor
                 pnlMV2.Visible = False
             End If
 
-            If Header.Comopenflg = True Then
-                Header.SGCom.PortClose()
-                Header.Comopenflg = False
-            End If
+            SyncLock Header.SGCom
+                If Header.Comopenflg = True Then
+                    Header.SGCom.PortClose()
+                    Header.Comopenflg = False
+                End If
+            End SyncLock
             Btn_Manual.Visible = False
         End If
 
@@ -1004,8 +1012,10 @@ Public Class SubDisp_Monitor
         If (Header.MonSTATUS1 And &H2000) = &H2000 Then
             Dim senddata As String = Nothing
             Dim recdata As String = Nothing
-            Header.Itemdata = "0001"
-            data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, "0000", Header.Retry, senddata, recdata)
+            SyncLock Header.SGCom
+                Header.Itemdata = "0001"
+                data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, "0000", Header.Retry, senddata, recdata)
+            End SyncLock
             If data = Nothing Then
                 Header.MonComErr = Header.MonComErr Or &H20
                 Header.Monitor_Count = 0
@@ -1014,10 +1024,12 @@ Public Class SubDisp_Monitor
 
             End If
         Else
-            Header.Dnum = Nothing
-            Header.Bnum = Nothing
-            Header.Itemdata = "0001"
-            data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, "0001", Header.Retry, Header.Dnum, Header.Bnum)
+            SyncLock Header.SGCom
+                Header.Dnum = Nothing
+                Header.Bnum = Nothing
+                Header.Itemdata = "0001"
+                data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, "0001", Header.Retry, Header.Dnum, Header.Bnum)
+            End SyncLock
             If data = Nothing Then
                 Header.MonComErr = Header.MonComErr Or &H20
                 Header.Monitor_Count = 0
@@ -1088,8 +1100,11 @@ Public Class SubDisp_Monitor
             Dim senddata As String = Convert.ToInt16(nmud.Value * 10).ToString("X4")
             Dim recdata As String = Nothing
             Dim recnum As String = Nothing
-            Header.Itemdata = nmud.Tag
-            Dim data As String = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, senddata, Header.Retry, recdata, recnum)
+            Dim data As String
+            SyncLock Header.SGCom
+                Header.Itemdata = nmud.Tag
+                data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, senddata, Header.Retry, recdata, recnum)
+            End SyncLock
             If data = Nothing Then
                 Header.MonComErr = Header.MonComErr Or &H20
                 Header.Monitor_Count = 0
@@ -1115,8 +1130,11 @@ Public Class SubDisp_Monitor
         senddata = Convert.ToInt16(nmud.Value * 10).ToString("X4")
         recdata = Nothing
         recnum = Nothing
-        Header.Itemdata = nmud.Tag
-        Dim data As String = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, senddata, Header.Retry, recdata, recnum)
+        Dim data As String
+        SyncLock Header.SGCom
+            Header.Itemdata = nmud.Tag
+            data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, senddata, Header.Retry, recdata, recnum)
+        End SyncLock
         If data = Nothing Then
             Header.MonComErr = Header.MonComErr Or &H20
             Header.Monitor_Count = 0
@@ -1189,10 +1207,13 @@ Public Class SubDisp_Monitor
                  senddata = CInt(socket.Tag * 256 + flag).ToString("X4")
                  recdata = Nothing
                  recnum = Nothing
-                 Header.Itemdata = "0002"
+                 Dim data As String
+                 SyncLock Header.SGCom
+                     Header.Itemdata = "0002"
 
-                 Dim data As String = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, _
-                                                      senddata, Header.Retry, recdata, recnum)
+                     data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, _
+                                            senddata, Header.Retry, recdata, recnum)
+                 End SyncLock
                  If data = Nothing Then
                      Header.MonComErr = Header.MonComErr Or &H20
                      Header.Monitor_Count = 0
@@ -1232,10 +1253,13 @@ Public Class SubDisp_Monitor
         Dim recdata As String = Nothing
         Dim recnum As String = Nothing
 
-        Header.Itemdata = "0002"
+        Dim data As String
+        SyncLock Header.SGCom
+            Header.Itemdata = "0002"
 
-        Dim data As String = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, _
-                                             senddata, Header.Retry, recdata, recnum)
+            data = Header.Sendcomm(Header.strAdr, "00", "06", Header.Itemdata, _
+                                   senddata, Header.Retry, recdata, recnum)
+        End SyncLock
         If data = Nothing Then
             Header.MonComErr = Header.MonComErr Or &H20
             Header.Monitor_Count = 0

@@ -60,9 +60,16 @@ Public Class FileTests
 
         Dim bad As String = IO.Path.Combine(Folder, "bad.SGL")
         IO.File.WriteAllLines(bad, {"SGL,,,,,,,,,,,,", "not a command line"})
+        Ui.Shown.Clear()
         Load(m, bad)
         Ui.Run(Sub() Assert.Equal("SGL", m.Cmb_1.SelectedItem))
+        Dim oneLetter As String = IO.Path.Combine(Folder, "round.L")
+        IO.File.Copy(file, oneLetter, True)
+        Load(m, oneLetter)
+        Dim failed As String = Global.RENLATEC.My.Resources.msgbox051
+        Assert.Equal({Global.RENLATEC.My.Resources.msgbox033, failed, Global.RENLATEC.My.Resources.msgbox033, failed}, Ui.Shown)
         MainDispTests.Pick(m, "SGF", "Yes", "Yes")                        ' the grids still work
+        Assert.Equal("SGF", Header.TypeName2)
         Ui.Run(Sub() Assert.Equal("Input type", m.DG_data1.Rows(0).Cells(0).Value))
     End Sub
 End Class

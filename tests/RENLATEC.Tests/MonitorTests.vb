@@ -59,6 +59,12 @@ Public Class MonitorTests
             Ui.Run(Sub() m.ToolStripDownload.PerformClick())              ' and so does download
             Ui.Settle()
             Assert.Equal(1, Header.MonState)
+            DeviceStandIn.DetachAll()
+            Ui.Answers.Enqueue("No")
+            Ui.Run(Sub() m.ToolStripUpload.PerformClick())                ' and an upload with no reply
+            Ui.Settle()
+            Assert.Equal(1, Header.MonState)
+            device = Ui.Device("converter.dev")
             device.Register(&HB0) = 4321
             Until(Function() mon.Lbl_PV1.Text = "43.21")
 

@@ -10,7 +10,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub AllDataShowsEverySettingFormatted()
-        Ui.Device("converter.dev")
+        Dim device = Ui.Device("converter.dev")
         Dim m = Ui.Main()
         MainDispTests.Pick(m, "SGL", "Yes", "Yes")
         Dim c = Ui.Loaded(m)
@@ -50,5 +50,13 @@ Public Class SheetTests
                    Assert.Equal(m.DG_data2.Rows(3).Cells(1).Value, value("Alarm 1 hysteresis"))
                    Header.f.Close()
                End Sub)
+
+        device.Register(&H61) = -12345                                    ' a minus sign and five digits
+        Ui.Answers.Enqueue("No")
+        Ui.Run(Sub() m.ToolStripUpload.PerformClick())
+        Ui.Settle()
+        rows = Sheet(m).DataSet1.DataTable1
+        Assert.Equal("-123.45", value("PV bias"))
+        Ui.Run(Sub() Header.f.Close())
     End Sub
 End Class

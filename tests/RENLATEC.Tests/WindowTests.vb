@@ -34,6 +34,11 @@ Public Class WindowTests
                    Assert.Equal(New Point(1, 0), m.DG_data1.CurrentCellAddress)
                    Assert.Null(m.DG_data5.CurrentCell)
                    Assert.True(m.TabControl1.ItemSize.Height > 0)
+                   Dim size = m.Size
+                   m.Size = New Size(120, 100)                             ' too narrow for any text
+                   Ui.Invoke(m, "MainDisp_Resize")
+                   m.Size = size
+                   Ui.Invoke(m, "MainDisp_Resize")
                End Sub)
     End Sub
 

@@ -2296,6 +2296,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property msgbox051() As String
+            Get
+                Return ResourceManager.GetString("msgbox051", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property None00() As String
             Get
                 Return ResourceManager.GetString("None00", resourceCulture)

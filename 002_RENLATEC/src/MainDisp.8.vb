@@ -181,8 +181,8 @@ Partial Public Class MainDisp
                             download_Sub()
 
                             ' Each download_Sub pass resets Down_ErrCount, so up to 5 more full
-                            ' passes are made. The loop stops once two passes in a row end with
-                            ' the same count.
+                            ' passes are made. The loop stops once a pass ends with the count
+                            ' kept from the pass before it, which starts at 0 for each download.
                             If Down_ErrCount <> 0 Then
                                 Down_ErrCount_old = 0
                                 For j = 0 To 4 'エラー回数

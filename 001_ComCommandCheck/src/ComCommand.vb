@@ -420,7 +420,6 @@ Public Class ComCommand
         Dim ModeNo As Integer
         Dim tmp As String
         Dim LineIndex As Integer
-        Dim ModeNumber As Integer
         Dim Value As Integer
         Dim Under_C As Integer
         Dim Upper_C As Integer
@@ -432,21 +431,18 @@ Public Class ComCommand
         Dim Upper_Deg_F As Integer
         Dim lp As IO.StreamReader = Nothing
         Try
-            ' Input_C_Data collects upper-limit rows and Input_F_Data under-limit rows; they end
-            ' up in UpperLimitItem and UnderLimitItem.
-            Dim Input_C_Data As LimitData()
-            Dim Input_F_Data As LimitData()
+            Dim Upper_Data As LimitData()
+            Dim Under_Data As LimitData()
             ' Each mode's rows go into fixed 51-entry buffers, indices 0 to 50. A 52nd row for one
             ' mode throws, the empty Catch swallows it, and the rest of the file is not loaded.
-            ReDim Input_C_Data(50)
-            ReDim Input_F_Data(50)
+            ReDim Upper_Data(50)
+            ReDim Under_Data(50)
             Value = 0
             tmp = ""
             ModeNo = 0
             LineIndex = 0
             lp = New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
             Dim line As String
-            ModeNumber = 0
             ' The first line is read and discarded as a header.
             line = lp.ReadLine
             While (1)
@@ -454,18 +450,18 @@ Public Class ComCommand
                 ' VB string equality treats Nothing and "" alike, so the end of the file or the
                 ' first blank line ends reading and stores the last mode's rows.
                 If line = vbNullString Then
-                    Dim NewInput_C_Data As LimitData()
-                    Dim NewInput_F_Data As LimitData()
+                    Dim NewUpper_Data As LimitData()
+                    Dim NewUnder_Data As LimitData()
                     ' The copy holds Value + 1 entries: the rows read plus one trailing entry left
                     ' at zero. For example, 3 rows give indices 0 to 3, and index 3 is all zeros.
-                    ReDim NewInput_C_Data(Value)
-                    ReDim NewInput_F_Data(Value)
+                    ReDim NewUpper_Data(Value)
+                    ReDim NewUnder_Data(Value)
                     For i = 0 To Value - 1
-                        NewInput_C_Data(i) = Input_C_Data(i)
-                        NewInput_F_Data(i) = Input_F_Data(i)
+                        NewUpper_Data(i) = Upper_Data(i)
+                        NewUnder_Data(i) = Under_Data(i)
                     Next
-                    UpperLimitItem.Add(NewInput_C_Data)
-                    UnderLimitItem.Add(NewInput_F_Data)
+                    UpperLimitItem.Add(NewUpper_Data)
+                    UnderLimitItem.Add(NewUnder_Data)
                     Value = 0
                     lp.Close()
                     Exit While
@@ -507,16 +503,16 @@ Public Class ComCommand
                 ' start at 0, rise by one and each mode's rows are contiguous; a gap leaves later
                 ' tables at indices that no longer match their mode number.
                 If Not UpperLimitItem.Count = ModeNo Then
-                    Dim NewInput_C_Data As LimitData()
-                    Dim NewInput_F_Data As LimitData()
-                    ReDim NewInput_C_Data(Value)
-                    ReDim NewInput_F_Data(Value)
+                    Dim NewUpper_Data As LimitData()
+                    Dim NewUnder_Data As LimitData()
+                    ReDim NewUpper_Data(Value)
+                    ReDim NewUnder_Data(Value)
                     For i = 0 To Value - 1
-                        NewInput_C_Data(i) = Input_C_Data(i)
-                        NewInput_F_Data(i) = Input_F_Data(i)
+                        NewUpper_Data(i) = Upper_Data(i)
+                        NewUnder_Data(i) = Under_Data(i)
                     Next
-                    UpperLimitItem.Add(NewInput_C_Data)
-                    UnderLimitItem.Add(NewInput_F_Data)
+                    UpperLimitItem.Add(NewUpper_Data)
+                    UnderLimitItem.Add(NewUnder_Data)
                     Value = 0
                 End If
                 Dim UpperItem As LimitData
@@ -531,8 +527,8 @@ Public Class ComCommand
                 UnderItem.Input_F = Under_F
                 UnderItem.Input_Deg_C = Under_Deg_C
                 UnderItem.Input_Deg_F = Under_Deg_F
-                Input_C_Data(Value) = UpperItem
-                Input_F_Data(Value) = UnderItem
+                Upper_Data(Value) = UpperItem
+                Under_Data(Value) = UnderItem
                 Value += 1
                 LineIndex = 0
             End While
@@ -553,13 +549,11 @@ Public Class ComCommand
             ' unlike the shift_jis files.
             Dim Input_Data As Input() = New Input(50) {}
             Dim LineIndex As Integer = 0
-            Dim Upper As Integer = Nothing
-            Dim Under As Integer = Nothing
-            Dim ModeNo As Integer = Nothing
+            Dim Upper As Integer
+            Dim Under As Integer
+            Dim ModeNo As Integer
             Dim scrap As String = ""
             Dim Value As Integer = 0
-            Dim i As Integer = 0
-            Dim Check As Boolean = False
             lp = New IO.StreamReader(Path)
             Dim line As String
             Dim Limit As Input
@@ -631,27 +625,22 @@ Public Class ComCommand
             Dim format As Integer = 0
             Dim button_format As Integer = 0
             Dim combobox_setting As Integer = 0
-            Dim Lower As Integer = 0
-            Dim row As Integer = 0
-            Dim UnderLimit As Integer = 0
-            Dim UpperLimit As Integer = 0
+            Dim Under As Integer = 0
+            Dim column As Integer = 0
+            Dim SettingNo As Integer = 0
+            Dim Upper As Integer = 0
             Dim RW As Boolean = False
             Dim setting As String = ""
-            Dim Line_Count As Integer = 0
             Dim Degree As Integer = 0
             lp = New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
             Dim LineIndex As Integer = 0
-            Dim LineNumber As Integer = 0
             Dim line As String
             ' The first line is a header and is skipped.
             line = lp.ReadLine
             While (1)
                 line = lp.ReadLine
                 If line = vbNullString Then
-                    For Each a In Command
-                        Line_Count += 1
-                    Next
-                    _Num = Line_Count
+                    _Num = Command.Count
                     lp.Close()
                     Return True
                 End If
@@ -662,7 +651,7 @@ Public Class ComCommand
                 For LineIndex = 0 To line.Length - 1
                     Dim scrap As Char = line(LineIndex)
                     If scrap = "," Then
-                        Select Case row
+                        Select Case column
                             Case 0
                                 Name = setting
                             Case 1
@@ -678,11 +667,11 @@ Public Class ComCommand
                             Case 6
                                 Limit = Integer.Parse(setting)
                             Case 7
-                                UnderLimit = Integer.Parse(setting)
+                                SettingNo = Integer.Parse(setting)
                             Case 5
-                                UpperLimit = Integer.Parse(setting)
+                                Upper = Integer.Parse(setting)
                             Case 4
-                                Lower = Integer.Parse(setting)
+                                Under = Integer.Parse(setting)
                             Case 8
                                 format = Integer.Parse(setting)
                             Case 9
@@ -698,10 +687,10 @@ Public Class ComCommand
                                     RW = True
                                 End If
                             Case 12
-                                LineNumber = Integer.Parse(setting)
+                                Degree = Integer.Parse(setting)
                         End Select
                         setting = ""
-                        row += 1
+                        column += 1
                     Else
                         setting &= scrap
                     End If
@@ -721,13 +710,12 @@ Public Class ComCommand
                 NewCommand.Format = format
                 NewCommand.Combo_Format = combobox_setting
                 NewCommand.Read_Write = RW
-                ' Setting is column 7, held in the local named UnderLimit.
-                NewCommand.Setting = UnderLimit
-                NewCommand.Degree = LineNumber
+                NewCommand.Setting = SettingNo
+                NewCommand.Degree = Degree
                 Dim Limit_Check As LimitCheck
 
-                Limit_Check.UnderLimit = Lower
-                Limit_Check.UpperLimit = UpperLimit
+                Limit_Check.UnderLimit = Under
+                Limit_Check.UpperLimit = Upper
                 Command.Add(NewCommand)
                 Limit_Data.Add(Limit_Check)
                 ' Data is assigned only after the command is in Command with its handler attached.
@@ -735,17 +723,17 @@ Public Class ComCommand
                 ' Command, so the initial value reaches the matching class field only in this
                 ' order.
                 Command.Item(Command.Count - 1).Data = data
-                Address = CStr(0)
+                Address = "0"
                 Name = ""
                 Limit = 0
                 button_format = 0
                 format = 0
                 combobox_setting = 0
-                RW = Nothing
-                UnderLimit = 0
-                Lower = 0
-                UpperLimit = 0
-                row = 0
+                RW = False
+                SettingNo = 0
+                Under = 0
+                Upper = 0
+                column = 0
                 setting = ""
             End While
         Catch ex As Exception
@@ -757,19 +745,19 @@ Public Class ComCommand
     ''' <summary>
     ''' SUP検索用の上限値を求める関数
     ''' </summary>
-    ''' <param name="Address">書き込む項目の番号</param>
+    ''' <param name="Index">書き込む項目の番号</param>
     ''' <param name="Alarm">要らない</param>
     ''' <returns>求めた上限値</returns>
-    Function UpperLimit(ByVal Address As Integer, Optional ByVal Alarm As Integer = 0) As Integer
-        ' Address indexes both Command and Limit_Data, which FileRead fills in step. Group 0 uses
-        ' the bounds from the file. Other groups tie an item to its partner: in group 1, Setting 7
-        ' cannot exceed the current OUT1_100_Setting and Setting 8 cannot fall below
+    Function UpperLimit(ByVal Index As Integer, Optional ByVal Alarm As Integer = 0) As Integer
+        ' Index is the position in both Command and Limit_Data, which FileRead fills in step.
+        ' Group 0 uses the bounds from the file. Other groups tie an item to its partner: in group
+        ' 1, Setting 7 cannot exceed the current OUT1_100_Setting and Setting 8 cannot fall below
         ' OUT1_0_Setting, so the pair never crosses. Alarm is not read.
-        Select Case Command.Item(Address).Limit
+        Select Case Command.Item(Index).Limit
             Case 0
-                Return CType(Limit_Data(Address), LimitCheck).UpperLimit
+                Return Limit_Data(Index).UpperLimit
             Case 1
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_100_Setting
                     Case 8
@@ -798,7 +786,7 @@ Public Class ComCommand
                         Return OUT1_100_Setting
                 End Select
             Case 2
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_100_Setting
                     Case 10
@@ -828,7 +816,7 @@ Public Class ComCommand
                         Return OUT2_100_Setting
                 End Select
             Case 3
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_100_Disp_Setting
                     Case 12
@@ -837,7 +825,7 @@ Public Class ComCommand
                         Return OUT1_100_Disp_Setting
                 End Select
             Case 4
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_Upper_Setting
                     Case 14
@@ -846,7 +834,7 @@ Public Class ComCommand
                         Return OUT1_Upper_Setting
                 End Select
             Case 5
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_Input2_Setting
                     Case 16
@@ -855,7 +843,7 @@ Public Class ComCommand
                         Return OUT1_Input2_Setting
                 End Select
             Case 6
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_100_Disp_Setting
                     Case 18
@@ -864,7 +852,7 @@ Public Class ComCommand
                         Return OUT2_100_Disp_Setting
                 End Select
             Case 7
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_Upper_Setting
                     Case 20
@@ -873,7 +861,7 @@ Public Class ComCommand
                         Return OUT2_Upper_Setting
                 End Select
             Case 8
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_Input2_Setting
                     Case 22
@@ -889,15 +877,15 @@ Public Class ComCommand
     ''' <summary>
     ''' SUP検索用の下限値を求める関数
     ''' </summary>
-    ''' <param name="Address">書き込む項目の番号</param>
+    ''' <param name="Index">書き込む項目の番号</param>
     ''' <param name="Alarm">要らない</param>
     ''' <returns>求めた下限値</returns>
-    Function UnderLimit(ByVal Address As Integer, Optional ByVal Alarm As Integer = 0) As Integer
-        Select Case Command.Item(Address).Limit
+    Function UnderLimit(ByVal Index As Integer, Optional ByVal Alarm As Integer = 0) As Integer
+        Select Case Command.Item(Index).Limit
             Case 0
-                Return CType(Limit_Data(Address), LimitCheck).UnderLimit
+                Return Limit_Data(Index).UnderLimit
             Case 1
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_0_Setting
                     Case 8
@@ -923,7 +911,7 @@ Public Class ComCommand
                         End Select
                 End Select
             Case 2
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_0_Setting
                     Case 10
@@ -955,7 +943,7 @@ Public Class ComCommand
                         End Select
                 End Select
             Case 3
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_0_Disp_Setting
                     Case 11
@@ -964,7 +952,7 @@ Public Class ComCommand
                         Return OUT1_0_Disp_Setting
                 End Select
             Case 4
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_Under_Setting
                     Case 13
@@ -973,7 +961,7 @@ Public Class ComCommand
                         Return OUT1_Under_Setting
                 End Select
             Case 5
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT1_Input1_Setting
                     Case 15
@@ -982,7 +970,7 @@ Public Class ComCommand
                         Return OUT1_Input1_Setting
                 End Select
             Case 6
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_0_Disp_Setting
                     Case 17
@@ -991,7 +979,7 @@ Public Class ComCommand
                         Return OUT2_0_Disp_Setting
                 End Select
             Case 7
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_Under_Setting
                     Case 19
@@ -1000,7 +988,7 @@ Public Class ComCommand
                         Return OUT2_Under_Setting
                 End Select
             Case 8
-                Select Case Command.Item(Address).Setting
+                Select Case Command.Item(Index).Setting
                     Case 0
                         Return OUT2_Input1_Setting
                     Case 21

@@ -99,12 +99,11 @@ Partial Public Class MainDisp
                             DataGridViewChange()
 
                             ' Six grids, indices 0 to 5. Only the grid whose Tag equals selectDgv
-                            ' gets a cursor, at row 0, column 1, and that grid needs at least one
-                            ' row.
+                            ' gets a cursor, at row 0, column 1, when the loaded model gives it rows.
                             For i As Integer = 0 To 5
                                 If dgView(i).Tag <> selectDgv Then
                                     dgView(i).CurrentCell = Nothing
-                                Else
+                                ElseIf dgView(i).RowCount > 0 Then
                                     dgView(i).CurrentCell = dgView(i).Rows(0).Cells(1)       'Rows(カーソル行座標).Cells(カーソル列座標)
                                 End If
                             Next

@@ -50,7 +50,9 @@ Public Class FileTests
         Ui.Run(Sub() m.RdB_1.Checked = True)
         Ui.Settle()
         MainDispTests.Pick(m, "SGL", "Yes", "Yes")
+        Ui.Run(Sub() m.DG_data3.Focus())                                 ' a grid that ACV leaves empty
         Load(m, other)
+        Assert.DoesNotContain(Global.RENLATEC.My.Resources.msgbox051, Ui.Shown)
         Ui.Run(Sub()
                    Assert.Equal("ACV", m.Cmb_1.SelectedItem)
                    Assert.True(m.RdB_2.Checked)

@@ -32,7 +32,7 @@ Public Class CmbData
             Dim CODE_JP As String = ""
             Dim CODE_EN As String = ""
             Dim CODE_NO As Integer = 0
-            Dim ITEM_NO As String = ""
+            Dim FieldText As String = ""
             Dim CNT_NO As Integer = 0
 
             ' The file must be Shift_JIS encoded, or the Japanese labels will be garbled.
@@ -78,23 +78,23 @@ Public Class CmbData
 
                         Select Case CNT_NO
                             Case 0
-                                CODE_NO = Integer.Parse(ITEM_NO)
+                                CODE_NO = Integer.Parse(FieldText)
 
                             Case 1
-                                CODE_EN = ITEM_NO
+                                CODE_EN = FieldText
 
                             Case 2
-                                CODE_JP = ITEM_NO
+                                CODE_JP = FieldText
 
                         End Select
 
-                        ITEM_NO = ""
+                        FieldText = ""
                         CNT_NO += 1
 
 
                     Else
 
-                        ITEM_NO &= Code
+                        FieldText &= Code
 
                     End If
 

@@ -725,8 +725,6 @@ Module Header
         path = Application.StartupPath
 
         ''メソッドカルチャー情報を取得                       'add 2015.10.21
-        Dim currentThreadCulture As System.Globalization.CultureInfo
-        currentThreadCulture = System.Globalization.CultureInfo.CurrentCulture
         ' 2 文字の言語略称を取り出す 
         Dim CNameJa As String
 
@@ -852,7 +850,6 @@ err:     '2
     ''-------------------------------------------------------------------------------
     Public Function SetSpeed(ByVal IniPort As String, ByVal IniSpeed As String) As String
         Dim res As String
-        Dim sel As Integer
 
         On Error GoTo Err
 
@@ -898,7 +895,7 @@ Err:     '2
             Beep()   '2019.03.01変更
             Beep()         '2019.03.01変更
 
-            sel = MsgBox(My.Resources.msg012, MsgBoxStyle.Critical, My.Resources.msg013)
+            MsgBox(My.Resources.msg012, MsgBoxStyle.Critical, My.Resources.msg013)
             Monitor_end()
         Else
             Resume Next
@@ -944,7 +941,6 @@ err:     '2011.06
     ''' </summary>
     Public Function SetSpeed1(ByVal IniPort As String, ByVal IniSpeed As String) As String
         Dim res As String
-        Dim sel As Integer
 
         On Error GoTo Err
 
@@ -979,7 +975,7 @@ Err:     '2
             Beep()   '2019.03.01変更
             Beep()         '2019.03.01変更
 
-            sel = MsgBox(My.Resources.msg012, MsgBoxStyle.Critical, My.Resources.msg013)
+            MsgBox(My.Resources.msg012, MsgBoxStyle.Critical, My.Resources.msg013)
             Monitor_end()
         Else
             Resume Next
@@ -1154,7 +1150,7 @@ Err:     '2
                             Case Com_00D2
                                 MonKEYCHANGE = CType(Val("&H" & readstr.Substring(6, 4)), Short)  'cast　2019-10-11
                             Case Else
-                                readdata(CType(ReadNo, Short)) = CType(Val("&H" & readstr.Substring(6, 4)), Integer)
+                                readdata(ReadNo) = CType(Val("&H" & readstr.Substring(6, 4)), Integer)
                         End Select
 
                         ''ver.2.0.0.2
@@ -1193,7 +1189,7 @@ Err:     '2
                         ' The word for row LH sits at 6 + (LH - ReadNo) * 4. For example, the
                         ' third word of a block is at character 14.
                         For LH = ReadNo To ReadNo + Res_No
-                            LL = CType((LH - ReadNo), Short)
+                            LL = LH - ReadNo
                             Select Case LH
                                 Case 0
                                     MonPRS_NO = CType(Val("&H" & readstr.Substring((6 + (LL * 4)), 4)), Short)  'cast　2019-10-11
@@ -1229,7 +1225,7 @@ Err:     '2
                                 Case Com_00D2
                                     MonKEYCHANGE = CType(Val("&H" & readstr.Substring((6 + (LL * 4)), 4)), Short)
                                 Case Else
-                                    readdata(CType(LH, Short)) = CType(Val("&H" & readstr.Substring((6 + (LL * 4)), 4)), Integer)         'ver2.0.0.1
+                                    readdata(LH) = CType(Val("&H" & readstr.Substring((6 + (LL * 4)), 4)), Integer)         'ver2.0.0.1
                             End Select
                         Next
 
@@ -1481,7 +1477,7 @@ Err:     '2
                     ' Moving number to the block's last row lets Next step to the first row of the
                     ' next block. For example, number 0 becomes 15, then Next gives 16.
                     number = CType(number + (readsize - 1), Short)  'cast 2019-09-27
-                    WaitDisp.WaitBar.Value = CType(number, Integer)     'cast 2019-09-27
+                    WaitDisp.WaitBar.Value = number
 
                 Case 128 To 132
                     ReadNo = number
@@ -1492,7 +1488,7 @@ Err:     '2
                     res = Sendcomm(strAdr, subaddres, "03", Itemdata, "", CInt(Retry), Dnum, Bnum)
                     ReadCom(res, ReadNo)
                     number = CType(number + (readsize - 1), Short)  'cast 2019-09-27
-                    WaitDisp.WaitBar.Value = CType(number, Integer)    'cast 2019-09-27
+                    WaitDisp.WaitBar.Value = number
                 Case 133 To 207
                     ReadNo = number
                     readsize = 25
@@ -1502,7 +1498,7 @@ Err:     '2
                     res = Sendcomm(strAdr, subaddres, "03", Itemdata, "", CInt(Retry), Dnum, Bnum)
                     ReadCom(res, ReadNo)
                     number = CType(number + (readsize - 1), Short)  'cast 2019-09-27
-                    WaitDisp.WaitBar.Value = CType(number, Integer)    'cast 2019-09-27
+                    WaitDisp.WaitBar.Value = number
 
                 Case 208 To 210                                        'VER,OPUSE,KEYCHANG
                     ReadNo = number
@@ -1513,11 +1509,11 @@ Err:     '2
                     res = Sendcomm(strAdr, subaddres, "03", Itemdata, "", CInt(Retry), Dnum, Bnum)
                     ReadCom(res, ReadNo)
                     number = CType(number + (readsize - 1), Short)  'cast 2019-09-27
-                    WaitDisp.WaitBar.Value = CType(number, Integer)    'cast 2019-09-27
+                    WaitDisp.WaitBar.Value = number
 
                 ' Rows outside the known blocks are not read and only move the wait bar.
                 Case Else
-                    WaitDisp.WaitBar.Value = CType(number, Integer)    'cast 2019-09-27
+                    WaitDisp.WaitBar.Value = number
             End Select
         Next
         '

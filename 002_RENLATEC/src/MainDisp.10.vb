@@ -4,38 +4,38 @@ Partial Public Class MainDisp
     Inherits Form
 
     ''' <summary>
-    ''' Picks the decimal places for the item named in msg2 and writes the formatted msg3 into
-    ''' Header.Data_Set. Items that match no Case are shown as msg3 unchanged.
+    ''' Picks the decimal places for itemName and writes the formatted value into
+    ''' Header.Data_Set. Items that match no Case are shown as value unchanged.
     ''' </summary>
-    Public Sub Set_Value(ByVal msg1 As String, ByVal msg2 As String, ByVal msg3 As Short)
+    Public Sub Set_Value(ByVal modelName As String, ByVal itemName As String, ByVal value As Short)
         Dim Figure As Short
         Dim Point As Short
         ' The length counts a minus sign, so -12 gives Figure 3 and 12 gives Figure 2.
-        Figure = CShort(msg3.ToString.Length)
+        Figure = CShort(value.ToString.Length)
         ' The first matching Case wins, so a resource string listed twice is formatted by the
         ' earlier branch.
-        Select Case msg2
+        Select Case itemName
             Case My.Resources.Item_000, My.Resources.Item_001, My.Resources.Item_002, My.Resources.Item_003, _
                 My.Resources.Item_004, My.Resources.Item_005       '流量流積P1,分				
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_006, My.Resources.Item_007, My.Resources.Item_008       '流量流積流量(桁数), IN01(Q1)
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_009, My.Resources.Item_010, My.Resources.Item_011       '流量流積流量(桁数), IN02(Q2)
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_012, My.Resources.Item_013, My.Resources.Item_014       '流量流積流量(桁数), IN03(Q3)
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_015, My.Resources.Item_016, My.Resources.Item_017       '流量流積流量(桁数), IN04(Q4)
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
-            ' These are range tests on strings, so any msg2 that sorts between the two bounds
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
+            ' These are range tests on strings, so any itemName that sorts between the two bounds
             ' under the module's string comparison setting also lands here.
             Case My.Resources.Item_018 To My.Resources.Item_019, My.Resources.Item_020 To My.Resources.Item_021
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_022       '流量流積流積(Sum)		
                 Select Case Header.Input_Name
                     ' The two models in Model_Check01 and Model_Check02 always use one decimal
@@ -43,55 +43,55 @@ Partial Public Class MainDisp
                     Case My.Resources.Model_Check01, My.Resources.Model_Check02       '使用機種:YSLV,YSLT
                         Point = 1
                     Case Else
-                        Point = CShort(Header.DP_Point(0))
+                        Point = Header.DP_Point(0)
                 End Select
-                Call Set_Value2(Figure, Point, msg3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_023       '流量流積流積(S1)		
                 Select Case Header.Input_Name
                     Case My.Resources.Model_Check01, My.Resources.Model_Check02       '使用機種:YSLV,YSLT
                         Point = 1
                     Case Else
-                        ' Only msg1 "SGZ" takes DP_Point(2) here; every other source uses
+                        ' Only modelName "SGZ" takes DP_Point(2) here; every other source uses
                         ' DP_Point(0).
-                        If msg1 = "SGZ" Then
-                            Point = CShort(Header.DP_Point(2))
+                        If modelName = "SGZ" Then
+                            Point = Header.DP_Point(2)
                         Else
-                            Point = CShort(Header.DP_Point(0))
+                            Point = Header.DP_Point(0)
                         End If
                 End Select
-                Call Set_Value2(Figure, Point, msg3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_024, My.Resources.Item_025       '流量流積流積(S2)		
-                Point = CShort(Header.DP_Point(1))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(1)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_026, My.Resources.Item_027       '流量流積流積(S3)		
-                Point = CShort(Header.DP_Point(3))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_028, My.Resources.Item_029       '流量流積流積(S4)		
-                Point = CShort(Header.DP_Point(4))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(4)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_030, My.Resources.Item_031       '流量流積流積(D2)		
-                Point = CShort(Header.DP_Point(1))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(1)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_032, My.Resources.Item_033       '流量流積流積(D4)		
-                Point = CShort(Header.DP_Point(3))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_034, My.Resources.Item_035, My.Resources.Item_036, My.Resources.Item_037, _
                 My.Resources.Item_038, My.Resources.Item_039, My.Resources.Item_040, My.Resources.Item_041, _
                 My.Resources.Item_042, My.Resources.Item_043, My.Resources.Item_044, My.Resources.Item_045, _
                 My.Resources.Item_046       '流量流向DI, Q1~4, A1~8		
                 Point = 1
-                Call Set_Value2(Figure, Point, msg3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_047       '流量流向流れ向き		
                 Point = 2
                 ' Set_Value3 ignores the Figure and Point it is passed, so the 2 above has no
                 ' effect on the minutes-and-seconds text.
-                Call Set_Value3(Figure, Point, msg3)
+                Call Set_Value3(Figure, Point, value)
             Case My.Resources.Item_048, My.Resources.Item_049       '流量流向流速(Vout),流速(Vin)		
                 Point = 2
-                Call Set_Value2(Figure, Point, msg3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_050, My.Resources.Item_051       '流量流向流れ方向偏位		
                 Point = 3
-                Call Set_Value2(Figure, Point, msg3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_052, My.Resources.Item_053, My.Resources.Item_054, My.Resources.Item_055, _
                 My.Resources.Item_056, My.Resources.Item_057, My.Resources.Item_058, My.Resources.Item_059, _
                 My.Resources.Item_060, My.Resources.Item_061, My.Resources.Item_062, My.Resources.Item_063, _
@@ -99,8 +99,8 @@ Partial Public Class MainDisp
                 My.Resources.Item_068, My.Resources.Item_069, My.Resources.Item_070, My.Resources.Item_071, _
                 My.Resources.Item_072, My.Resources.Item_073, My.Resources.Item_074, My.Resources.Item_075, _
                 My.Resources.Item_076       '流量流量警報01~25		
-                Point = CShort(Header.DP_Point(0))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(0)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_077, My.Resources.Item_078, My.Resources.Item_079, My.Resources.Item_080, _
                 My.Resources.Item_081, My.Resources.Item_082, My.Resources.Item_083, My.Resources.Item_084, _
                 My.Resources.Item_085, My.Resources.Item_086, My.Resources.Item_087, My.Resources.Item_088, _
@@ -109,12 +109,12 @@ Partial Public Class MainDisp
                 My.Resources.Item_097, My.Resources.Item_098, My.Resources.Item_099, My.Resources.Item_100, _
                 My.Resources.Item_101       '流量流況警報01~25
                 Point = 1
-                Call Set_Value2(Figure, Point, msg3)
+                Call Set_Value2(Figure, Point, value)
             Case My.Resources.Item_102, My.Resources.Item_103       '流量流況速度(Vout),速度(Vin),
-                Point = CShort(Header.DP_Point(2))
-                Call Set_Value2(Figure, Point, msg3)
+                Point = Header.DP_Point(2)
+                Call Set_Value2(Figure, Point, value)
             Case Else
-                Header.Data_Set = CStr(msg3)
+                Header.Data_Set = CStr(value)
         End Select
     End Sub
 

@@ -71,8 +71,8 @@ Partial Public Class MainDisp
         '通信中結果を見る
         If (ComStat And ComStatus.STS_CTU) <> ComStatus.STS_CTU Then
             '通信待機中
-            CommState = 7
-            ' CommState 7 asks MainWork to connect. STS_CTU is checked again just below, so the
+            CommState = DOCOMCHECK
+            ' DOCOMCHECK asks MainWork to connect. STS_CTU is checked again just below, so the
             ' result of that connect attempt decides whether the upload goes ahead.
             Call MainWork()
         End If
@@ -175,15 +175,15 @@ Partial Public Class MainDisp
                 '取得した型式を分割
                 Type = TypeName1.Split("-")
 
-                Dim TypeArray As Char
+                Dim TypeChar As Char
                 ' The model name is the first "-" field, cut at its first space. For example,
                 ' "SGAL 12-AB3C" gives "SGAL".
-                For Each TypeArray In Type(0)
+                For Each TypeChar In Type(0)
 
-                    If TypeArray = " " Then
+                    If TypeChar = " " Then
                         Exit For
                     End If
-                    Typename = Typename + TypeArray
+                    Typename = Typename + TypeChar
                 Next
                 TypeName2 = Typename
 
@@ -539,12 +539,12 @@ Partial Public Class MainDisp
                     End If
                 Next
 
-                ' After the loop, two registers (four bytes) are read from 00D0. ReadNo 208 is the
-                ' same address in decimal.
+                ' After the loop, two registers (four bytes) are read from 00D0, which ReadCom
+                ' handles as Com_00D0.
                 Dnum = Microsoft.VisualBasic.Right("0000" + Hex(2), 4)
                 Bnum = Microsoft.VisualBasic.Right("00" + Hex(4), 2)
                 Itemdata = "00D0"
-                ReadNo = 208
+                ReadNo = Com_00D0
 
                 'Readコマンド送信
                 strData = Sendcomm(strAdr, "00", "03", Itemdata, "", retry, Dnum, Bnum)

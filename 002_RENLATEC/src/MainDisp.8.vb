@@ -7,8 +7,8 @@ Partial Public Class MainDisp
 #Region "SP2 DOWNLOADボタンの操作"
     Private Sub download()
         '監視中なら一時停止
-        If (ComStat And &H8) = &H8 Then
-            MonState = 2
+        If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
+            MonState = MonitorState.MON_ABO
             SubDisp_Monitor.ReadTimer.Stop()
             System.Threading.Thread.Sleep(100) 'Dely
         End If
@@ -22,13 +22,13 @@ Partial Public Class MainDisp
 
 
         '通信チェック1段目　PLCが通信を確立しているか
-        If (ComStat And &H2) <> &H2 Then
-            CommState = 7 'PLC通信ステータス　要求信号
+        If (ComStat And ComStatus.STS_CTU) <> ComStatus.STS_CTU Then
+            CommState = DOCOMCHECK 'PLC通信ステータス　要求信号
 
             MainWork()
 
             '通信チェック3段目　SP 通信ができていない。通信を確立してください
-            If (ComStat And &H2) <> &H2 Then
+            If (ComStat And ComStatus.STS_CTU) <> ComStatus.STS_CTU Then
                 MsgBox(My.Resources.msgbox039 & vbCrLf & My.Resources.msgbox009, 6, My.Resources.msg003) '通信不可'
                 Exit Sub
             End If
@@ -45,9 +45,9 @@ Partial Public Class MainDisp
             '型式チェック
             If ((MonSTATUS1 And &H1000) = &H1000) And Not ((MonSTATUS1 And &H2000) = &H2000) Then 'エラー有り
                 MsgBox(My.Resources.msgbox012, 6, My.Resources.msg003) 'エラーが発生しています。'
-                If (ComStat And &H8) <> &H8 Then Exit Sub
+                If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit Sub
 
-                MonState = 1
+                MonState = MonitorState.MON_STA
                 SubDisp_Monitor.ReadTimer.Enabled = True
                 SubDisp_Monitor.ReadTimer.Start()
                 System.Threading.Thread.Sleep(100) 'Dely
@@ -75,9 +75,9 @@ Partial Public Class MainDisp
             If Cmb_1.SelectedItem <> TypeName2 Then
                 MsgBox(My.Resources.msgbox018 & vbCrLf & My.Resources.msgbox023 & TypeName2 & vbCrLf & My.Resources.msgbox017, 6, My.Resources.msg003) 'ファイルの種類が間違っています。'
                 TypeName2 = Cmb_1.SelectedItem
-                MonStat = (MonStat And &HFFFFFFDF)
-                If (ComStat And &H8) <> &H8 Then Exit Sub
-                MonState = 1
+                MonStat = MonStat And Not MonitorStatus.MON_DID
+                If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit Sub
+                MonState = MonitorState.MON_STA
                 SubDisp_Monitor.ReadTimer.Enabled = True
                 SubDisp_Monitor.ReadTimer.Start()
                 System.Threading.Thread.Sleep(100) 'Dely
@@ -93,13 +93,13 @@ Partial Public Class MainDisp
         SetNo_flg = False
 
         '通信チェック1段目　PLCが通信を確立していれば
-        If (ComStat And &H2) = &H2 Then
+        If (ComStat And ComStatus.STS_CTU) = ComStatus.STS_CTU Then
             'オンラインか
             If Comopenflg = False Then '
                 'プラットフォーム通信　要求信号
                 If SGCom.PortOpen = False Then
                     MsgBox(My.Resources.msgbox039 & vbCrLf & My.Resources.msgbox009, 6, My.Resources.msg003) '通信不可'
-                    ComStat = (ComStat And &HFFFFFFFD)
+                    ComStat = ComStat And (Not ComStatus.STS_CTU)
                     Exit Sub
                 End If
                 Comopenflg = True
@@ -117,9 +117,9 @@ Partial Public Class MainDisp
             '型式チェック
             If ((MonSTATUS1 And &H1000) = &H1000) And Not ((MonSTATUS1 And &H2000) = &H2000) Then
                 MsgBox(My.Resources.msgbox012, 6, My.Resources.msg003) 'エラーが発生しています。'
-                If (ComStat And &H8) <> &H8 Then Exit Sub
+                If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit Sub
 
-                MonState = 1
+                MonState = MonitorState.MON_STA
                 SubDisp_Monitor.ReadTimer.Enabled = True
                 SubDisp_Monitor.ReadTimer.Start()
                 System.Threading.Thread.Sleep(100) 'Dely
@@ -129,7 +129,7 @@ Partial Public Class MainDisp
             '通信応答が無い場合は通信不可
             If IsNothing(ans) Then
                 MsgBox(My.Resources.msgbox039 & vbCrLf & My.Resources.msgbox009, 6, My.Resources.msg003) '通信不可'
-                ComStat = (ComStat And &HFFFFFFFD)
+                ComStat = ComStat And (Not ComStatus.STS_CTU)
                 Exit Sub
             End If
 
@@ -139,13 +139,13 @@ Partial Public Class MainDisp
 
             Select Case q1
                 Case vbYes
-                    If (ComStat And &H1) <> &H1 Then
-                        ComStat = ComStat Or 1
+                    If (ComStat And ComStatus.STS_COM) <> ComStatus.STS_COM Then
+                        ComStat = ComStat Or ComStatus.STS_COM
                         Comopenflg = True
                         SGCom.PortOpen()
                     End If
 
-                    If (MonStat And &H20) <> &H20 Then
+                    If (MonStat And MonitorStatus.MON_DID) <> MonitorStatus.MON_DID Then
 
 
                         'オンラインの場合
@@ -220,7 +220,7 @@ Partial Public Class MainDisp
                             If TypeName2 = "SGHH" Or TypeName2 = "SGHL" Then TypeName2 = "SGH"
                             If TypeName2 = "SGAL" Or TypeName2 = "SGAU" Then TypeName2 = TypeName2 & "-xx" & TypeName1.Split("-")(1).Substring(2, 1) & "x"
                             lbName1.Text = TypeName1
-                            MonStat = (MonStat And &HFFFFFFDF)
+                            MonStat = MonStat And Not MonitorStatus.MON_DID
                             'キーNoクリア
                             Set_Count = 0
                             Setting_data = Nothing
@@ -232,9 +232,9 @@ Partial Public Class MainDisp
                             '機種が違うとメッセージ
                             MsgBox(My.Resources.msgbox018 & vbCrLf & My.Resources.msgbox023 & TypeName2 & vbCrLf & My.Resources.msgbox017, 6, My.Resources.msg003) 'ファイルの種類が間違っています。'
                             TypeName2 = Cmb_1.SelectedItem
-                            MonStat = (MonStat And &HFFFFFFDF)
-                            If (ComStat And &H8) <> &H8 Then Exit Sub
-                            MonState = 1
+                            MonStat = MonStat And Not MonitorStatus.MON_DID
+                            If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit Sub
+                            MonState = MonitorState.MON_STA
                             SubDisp_Monitor.ReadTimer.Enabled = True
                             SubDisp_Monitor.ReadTimer.Start()
                             System.Threading.Thread.Sleep(100) 'Dely
@@ -244,18 +244,18 @@ Partial Public Class MainDisp
             End Select
         Else
             MsgBox(My.Resources.msgbox011 & vbCrLf & My.Resources.msgbox009, 6, My.Resources.msg003) 'PLCが通信を確立していません。'
-            If (ComStat And &H8) <> &H8 Then Exit Sub
+            If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit Sub
 
-            MonState = 1
+            MonState = MonitorState.MON_STA
             SubDisp_Monitor.ReadTimer.Enabled = True
             SubDisp_Monitor.ReadTimer.Start()
             System.Threading.Thread.Sleep(100) ' Dely
             Exit Sub
         End If
-        MonStat = (MonStat And &HFFFFFFDF)
+        MonStat = MonStat And Not MonitorStatus.MON_DID
         'モニタ中なら再開
-        If (ComStat And &H8) = &H8 Then
-            MonState = 1
+        If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
+            MonState = MonitorState.MON_STA
             SubDisp_Monitor.Lbl_Type2.Text = TypeName1
             SubDisp_Monitor.ReadTimer.Start()
             System.Threading.Thread.Sleep(100) ' Dely
@@ -266,7 +266,7 @@ Partial Public Class MainDisp
             Comopenflg = False
         End If
 
-        If (MonStat And &H80) = &H80 Then
+        If (MonStat And MonitorStatus.MON_INF) = MonitorStatus.MON_INF Then
             SubDisp_Info1.Lbl_04.Text = TypeName3
             SubDisp_Info1.Lbl_05.Text = TypeName1
             SubDisp_Info1.Lbl_06.Text = TypeName4
@@ -286,7 +286,7 @@ Partial Public Class MainDisp
 
         ' Bit 0x20 marks a download in progress. download checks it and does not start a second
         ' download while it is set. Every failure path clears it.
-        MonStat = (MonStat Or &H20)
+        MonStat = MonStat Or MonitorStatus.MON_DID
 
         Waitbar_Max = LoadData.Command.Count()
         WaitDisp.Show()
@@ -419,7 +419,7 @@ Partial Public Class MainDisp
             Catch ex As Exception
                 'TEST4 受信データコードに変換出来ないとき
                 MsgBox(My.Resources.msgbox016 & vbCrLf & My.Resources.msgbox017, 6, My.Resources.msg003) ' ダウンロードに失敗しました データ送信中断します
-                ComStat = (ComStat And &HFFFFFFFD)
+                ComStat = ComStat And (Not ComStatus.STS_CTU)
                 Exit For
             End Try
             ' The second reply byte is the echoed function code. The 8x codes below are the same
@@ -430,9 +430,9 @@ Partial Public Class MainDisp
                 Case "", " "
                     WaitDisp.Close()
                     MsgBox(My.Resources.msgbox016 & vbCrLf & My.Resources.msgbox017, 6, My.Resources.msg003) ' ダウンロードに失敗しました
-                    MonStat = (MonStat And &HFFFFFFDF)
-                    If (ComStat And &H8) <> &H8 Then Exit For
-                    MonState = 1
+                    MonStat = MonStat And Not MonitorStatus.MON_DID
+                    If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit For
+                    MonState = MonitorState.MON_STA
                     SubDisp_Monitor.ReadTimer.Enabled = True
                     SubDisp_Monitor.ReadTimer.Start()
                     System.Threading.Thread.Sleep(100) ' Dely
@@ -480,7 +480,7 @@ Partial Public Class MainDisp
             End Select
 
             j = 0
-            If (MonStat And &H20) = &H20 Then
+            If (MonStat And MonitorStatus.MON_DID) = MonitorStatus.MON_DID Then
                 'データが無くなるまでLoop
 
                 For chkNo As Short = SetNo To SetNo + (i - 1)
@@ -504,9 +504,9 @@ Partial Public Class MainDisp
             Else
                 WaitDisp.Close()
                 MsgBox(My.Resources.msgbox016 & vbCrLf & My.Resources.msgbox017, 6, My.Resources.msg003) ' ダウンロードに失敗しました
-                MonStat = (MonStat And &HFFFFFFDF)
-                If (ComStat And &H8) <> &H8 Then Exit For
-                MonState = 1
+                MonStat = MonStat And Not MonitorStatus.MON_DID
+                If (ComStat And ComStatus.STS_MON) <> ComStatus.STS_MON Then Exit For
+                MonState = MonitorState.MON_STA
                 SubDisp_Monitor.ReadTimer.Enabled = True
                 SubDisp_Monitor.ReadTimer.Start()
                 System.Threading.Thread.Sleep(100) ' Dely
@@ -528,7 +528,7 @@ Partial Public Class MainDisp
 
     Private Sub ToolStripFileload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripFileload.Click
         '監視中の場合
-        If (ComStat And &H8) = &H8 Then
+        If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
             MsgBox(My.Resources.msgbox049, MsgBoxStyle.Exclamation, My.Resources.msg003) '監視中の為、ファイル読込不可
         Else
             Fileload()

@@ -14,8 +14,8 @@ Partial Public Class MainDisp
     Inherits System.Windows.Forms.Form
 
     Private Sub FileLoadMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileLoadMenuItem.Click
-        ' Bit 8 of ComStat is set while receiving, and loading is refused during that time.
-        If (ComStat And 8) = 8 Then
+        ' Loading is refused while monitoring (STS_MON).
+        If (ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
             MsgBox(My.Resources.msgbox049, MsgBoxStyle.Exclamation, My.Resources.msg003) ' 受信中です
             Exit Sub   '受信中は実行不可
         End If
@@ -27,9 +27,6 @@ Partial Public Class MainDisp
     Private Sub Fileload()
 
         Dim openFileDialog1 As New OpenFileDialog()
-        Dim Ret As Integer
-
-        Ret = 1
 
         ' Only a Yes answer goes on to the file dialog. Any other answer leaves the current data
         ' unchanged.
@@ -53,13 +50,13 @@ Partial Public Class MainDisp
 
                             DataFileRead(.FileName)
 
-                            Dim TypeName2 As String = Nothing
+                            Dim FileTypeName As String = Nothing
                             ' Keeps the text after the last ".", which is taken as the model name.
                             ' For example, "set.SGH" gives "SGH". With no dot, the whole path is
                             ' kept.
                             Dim List() As String = .FileName.Split(".")
                             For Each Str As String In List
-                                TypeName2 = Str
+                                FileTypeName = Str
                             Next
                             ' The handler is detached so that the combo changes made here do not
                             ' fire it. It is reattached only after SelectedItem has been set.
@@ -67,12 +64,12 @@ Partial Public Class MainDisp
                             ' The first two characters choose the model family. An "SG" prefix
                             ' selects RdB_1, any other prefix selects RdB_2, and the list is
                             ' refilled before SelectedItem is set.
-                            If Cmb_1.Text.Substring(0, 2) <> TypeName2.Substring(0, 2) Then
+                            If Cmb_1.Text.Substring(0, 2) <> FileTypeName.Substring(0, 2) Then
 
                                 ' RdB_1's handler is detached so that setting Checked here does
                                 ' not run it. It is reattached after Cmb1DataChenge.
                                 RemoveHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
-                                If TypeName2.Substring(0, 2) = "SG" Then
+                                If FileTypeName.Substring(0, 2) = "SG" Then
                                     RdB_1.Checked = True
                                     RdB_2.Checked = False
                                 Else
@@ -83,7 +80,7 @@ Partial Public Class MainDisp
                                 Cmb1DataChenge()
                                 AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                             End If
-                            Cmb_1.SelectedItem = TypeName2
+                            Cmb_1.SelectedItem = FileTypeName
                             AddHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
 
                             Header.TypeName2 = Cmb_1.SelectedItem
@@ -147,8 +144,6 @@ Partial Public Class MainDisp
                 .Filter = "*." & TypeName & "(DataFile)|*." & TypeName
                 .DefaultExt = "." & Cmb_1.SelectedItem
                 If .ShowDialog() = DialogResult.OK Then
-                    Dim Attr As FileAttribute
-                    Attr = Attr And (Not vbReadOnly)
                     strMyPath = .FileName
                     ' A successful write returns before File_Saveflg = True, so the flag stays
                     ' False after saving. It becomes True only when the dialog is cancelled.
@@ -266,7 +261,7 @@ Partial Public Class MainDisp
         SubDisp_Info1.Activate()
         MonStat = MonStat Or MonitorStatus.MON_INF
         If (ComStat And ComStatus.STS_CTU) <> ComStatus.STS_CTU Then
-            CommState = 7
+            CommState = DOCOMCHECK
             MainWork()
         End If
         Dnum = Nothing
@@ -282,17 +277,17 @@ Partial Public Class MainDisp
             ' Data code to character: 0–25 give 'A'–'Z' (2 gives 'C'), 26–35 give '0'–'9' (30
             ' gives '4'), then 36 '/', 37 '-', 38 '.', 39 space. Above 39, Multi_Text(cnt) keeps
             ' its old value, but cnt still advances.
-            If LoadData.Command(Convert.ToInt16(i)).Data <= 25 Then
-                Multi_Text(cnt) = Convert.ToChar(65 + LoadData.Command(Convert.ToInt16(i)).Data)
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 35 Then
-                Multi_Text(cnt) = Convert.ToChar(48 + LoadData.Command(Convert.ToInt16(i)).Data - 26)
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 36 Then
+            If LoadData.Command(i).Data <= 25 Then
+                Multi_Text(cnt) = Convert.ToChar(65 + LoadData.Command(i).Data)
+            ElseIf LoadData.Command(i).Data <= 35 Then
+                Multi_Text(cnt) = Convert.ToChar(48 + LoadData.Command(i).Data - 26)
+            ElseIf LoadData.Command(i).Data <= 36 Then
                 Multi_Text(cnt) = "/"
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 37 Then
+            ElseIf LoadData.Command(i).Data <= 37 Then
                 Multi_Text(cnt) = "-"
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 38 Then
+            ElseIf LoadData.Command(i).Data <= 38 Then
                 Multi_Text(cnt) = "."
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 39 Then
+            ElseIf LoadData.Command(i).Data <= 39 Then
                 Multi_Text(cnt) = " "
             End If
             cnt += 1
@@ -310,17 +305,17 @@ Partial Public Class MainDisp
 
             ' Uses the same code mapping as MultiMenuItem_Click and ReportMake. All three must
             ' change together.
-            If LoadData.Command(Convert.ToInt16(i)).Data <= 25 Then
-                Multi_Text(cnt) = Convert.ToChar(65 + LoadData.Command(Convert.ToInt16(i)).Data)
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 35 Then
-                Multi_Text(cnt) = Convert.ToChar(48 + LoadData.Command(Convert.ToInt16(i)).Data - 26)
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 36 Then
+            If LoadData.Command(i).Data <= 25 Then
+                Multi_Text(cnt) = Convert.ToChar(65 + LoadData.Command(i).Data)
+            ElseIf LoadData.Command(i).Data <= 35 Then
+                Multi_Text(cnt) = Convert.ToChar(48 + LoadData.Command(i).Data - 26)
+            ElseIf LoadData.Command(i).Data <= 36 Then
                 Multi_Text(cnt) = "/"
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 37 Then
+            ElseIf LoadData.Command(i).Data <= 37 Then
                 Multi_Text(cnt) = "-"
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 38 Then
+            ElseIf LoadData.Command(i).Data <= 38 Then
                 Multi_Text(cnt) = "."
-            ElseIf LoadData.Command(Convert.ToInt16(i)).Data <= 39 Then
+            ElseIf LoadData.Command(i).Data <= 39 Then
                 Multi_Text(cnt) = " "
             End If
             cnt += 1
@@ -348,16 +343,16 @@ Partial Public Class MainDisp
 
     Private Sub Cmb_TypeRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ' Bit 1 of ComStat marks the port as open. It is set before PortOpen and cleared only on
-        ' the no-reply path below, so after a reply the port stays open.
-        If (ComStat And 1) <> 1 Then      ' 送受信中を表すフラグに 1 を追加
-            ComStat = ComStat Or 1
+        ' STS_COM marks the port as open. It is set before PortOpen and cleared only on the
+        ' no-reply path below, so after a reply the port stays open.
+        If (ComStat And ComStatus.STS_COM) <> ComStatus.STS_COM Then      ' 送受信中を表すフラグに 1 を追加
+            ComStat = ComStat Or ComStatus.STS_COM
             Comopenflg = True             'PC通信中
             SGCom.PortOpen()
         End If
 
-        If (ComStat And 2) <> 2 Then
-            CommState = 7
+        If (ComStat And ComStatus.STS_CTU) <> ComStatus.STS_CTU Then
+            CommState = DOCOMCHECK
             MainWork()
         End If
 
@@ -370,11 +365,11 @@ Partial Public Class MainDisp
         Dim readcomm As String = Nothing
         readcomm = Sendcomm(strAdr, "00", "2B", Itemdata, "0E0100", Retry, Dnum, Bnum)
 
-        ' A Nothing result means no reply. Bit 1 is then cleared and the port closed before
+        ' A Nothing result means no reply. STS_COM is then cleared and the port closed before
         ' leaving.
         If readcomm = Nothing Then
             MsgBox(My.Resources.msgbox006 + vbCrLf + My.Resources.msgbox007)
-            ComStat = ComStat And (Not 1)
+            ComStat = ComStat And (Not ComStatus.STS_COM)
             Comopenflg = False
             SGCom.PortClose()
             Exit Sub
@@ -382,15 +377,15 @@ Partial Public Class MainDisp
 
         ReadCom(readcomm, ReadNo)
 
-        Dim TypeName2 As String = Nothing
+        Dim TypeNameWk As String = Nothing
         ' The name is taken up to the first "-" and then up to the first space. For example,
         ' "SGHH-12 A" gives "SGHH".
         For Each c As Char In TypeName1.Split("-")(0)
             If c = " " Then Exit For
 
-            TypeName2 &= c
+            TypeNameWk &= c
         Next
-        Header.TypeName2 = TypeName2
+        Header.TypeName2 = TypeNameWk
 
         ' SGHH and SGHL are both treated as model SGH.
         If Header.TypeName2 = "SGHH" Or Header.TypeName2 = "SGHL" Then
@@ -422,12 +417,11 @@ Partial Public Class MainDisp
 
     Sub ReportMake(Optional ByVal RptNo As Integer = 0)
 
-        Dim Form As Integer = 0
+        Dim ReportRow As Integer = 0
         Dim KW As Boolean = False
 
         Dim OpenFormCnt As Integer = My.Application.OpenForms.Count
 
-        Dim ColumnCnt() As Integer = {0, 0, 0, 0, 0, 0}
 
         Input_Name = Nothing
 
@@ -463,7 +457,6 @@ Partial Public Class MainDisp
                 .SetData = My.Resources.msgbox046
                 .TaniT = ""
 
-                Dim Ci As CultureInfo = CultureInfo.CurrentCulture
                 ' The date uses the long date format of the current culture.
                 .Day = Date.Today.ToLongDateString
 
@@ -622,7 +615,7 @@ Partial Public Class MainDisp
                         .EndEdit()
                     End With
                     ds.DataTable1.Rows.Add(Dr1)
-                    Form += 1
+                    ReportRow += 1
                 End If
 
                 '改行
@@ -675,7 +668,7 @@ Partial Public Class MainDisp
                             .EndEdit()
                         End With
                         ds.DataTable1.Rows.Add(Dr5)
-                        Form += 1
+                        ReportRow += 1
                         str = ""
                         sm = Chr(34)
                     End If
@@ -686,9 +679,9 @@ Partial Public Class MainDisp
             If KW = True Then
                 Dim Pos As Integer = 0
 
-                ' Blank rows bring Form up to a multiple of 29 before the Format 4/5 rows begin.
-                ' For example, Form 40 gets 18 blank rows and ends at 58.
-                If Form Mod 29 <> 0 Then
+                ' Blank rows bring ReportRow up to a multiple of 29 before the Format 4/5 rows begin.
+                ' For example, ReportRow 40 gets 18 blank rows and ends at 58.
+                If ReportRow Mod 29 <> 0 Then
                     Do
                         Dim Dr21 As DataSet1.DataTable1Row
                         Dr21 = DirectCast(ds.DataTable1.NewRow, DataSet1.DataTable1Row)
@@ -701,18 +694,18 @@ Partial Public Class MainDisp
                             .EndEdit()
                         End With
                         ds.DataTable1.Rows.Add(Dr21)
-                        Form += 1
-                    Loop Until Form Mod 29 = 0
+                        ReportRow += 1
+                    Loop Until ReportRow Mod 29 = 0
                 End If
 
                 For Each Cmd As ComCommandCheck.ComCommand.CommandBox In LoadData.Command
                     If Cmd.Format = 4 Or Cmd.Format = 5 Then
                         ' Pos holds the Format of the previous command, whatever it was. Padding
                         ' to a multiple of 31 happens only at the first Format 5 command after a
-                        ' command with a different Format. For example, Form 60 gets 2 blank rows
+                        ' command with a different Format. For example, ReportRow 60 gets 2 blank rows
                         ' and ends at 62.
                         If Pos <> Cmd.Format Then
-                            If Form Mod 31 <> 0 Then
+                            If ReportRow Mod 31 <> 0 Then
                                 If Cmd.Format = 5 Then
                                     Do
                                         Dim Dr21 As DataSet1.DataTable1Row
@@ -726,8 +719,8 @@ Partial Public Class MainDisp
                                             .EndEdit()
                                         End With
                                         ds.DataTable1.Rows.Add(Dr21)
-                                        Form += 1
-                                    Loop Until Form Mod 31 = 0
+                                        ReportRow += 1
+                                    Loop Until ReportRow Mod 31 = 0
                                 End If
                             End If
                         End If
@@ -748,7 +741,7 @@ Partial Public Class MainDisp
                             .EndEdit()
                         End With
                         ds.DataTable1.Rows.Add(Dr2)
-                        Form += 1
+                        ReportRow += 1
                     End If
                     Pos = Cmd.Format
                 Next

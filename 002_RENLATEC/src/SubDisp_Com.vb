@@ -21,7 +21,7 @@ Public Class SubDisp_Com
         Me.Height = 360
 
         Dim i, j, k As Int16
-        Dim wY As Int16 = 0
+        Dim tabNo As Int16 = 0
         ' Labels 0 to 7 take captions Com_msg_001 to Com_msg_008. Labels 8 and 9 are the "msec"
         ' units at tops 170 and 200, which are rows 5 and 6 (timeout and send delay).
         For i = 0 To 9
@@ -47,9 +47,9 @@ Public Class SubDisp_Com
                     Label(i).TextAlign = ContentAlignment.MiddleLeft
             End Select
             Me.Controls.Add(Label(i))
-            ' wY numbers the tab order: labels 1 to 10, combo boxes 11 to 18, buttons 19 and 20.
-            wY = wY + 1
-            Label(i).TabIndex = wY
+            ' tabNo numbers the tab order: labels 1 to 10, combo boxes 11 to 18, buttons 19 and 20.
+            tabNo = tabNo + 1
+            Label(i).TabIndex = tabNo
         Next i
 
 
@@ -205,8 +205,8 @@ Public Class SubDisp_Com
                     AddHandler ComboBox(i, 1).SelectedIndexChanged, AddressOf Me.CmbRetry_Click
                     ComboBox(i, 1).DropDownStyle = ComboBoxStyle.DropDownList
             End Select
-            wY = wY + 1
-            ComboBox(i, 1).TabIndex = wY
+            tabNo = tabNo + 1
+            ComboBox(i, 1).TabIndex = tabNo
             Me.Controls.Add(ComboBox(i, 1))
         Next i
 
@@ -225,8 +225,8 @@ Public Class SubDisp_Com
             With My.Resources.ResourceManager
                 BtnSets(i).Text = .GetString("btnmsg" & Format(i, "000"))
             End With
-            wY = wY + 1
-            BtnSets(i).TabIndex = wY
+            tabNo = tabNo + 1
+            BtnSets(i).TabIndex = tabNo
             Me.Controls.Add(BtnSets(i))
             AddHandler BtnSets(i).Click, AddressOf Me.BtnSets_Click
         Next i
@@ -272,24 +272,24 @@ Public Class SubDisp_Com
                 End Select
             Next i
 
-            ' The new values are stored before MainWork runs, so the step for state 7 sees them.
+            ' The new values are stored before MainWork runs, so the DOCOMCHECK step sees them.
             ' ComFile_ok is cleared, so the next good reply saves them to the file.
             Header.ComStat = Header.ComStat And Not Header.ComCondition.ComFile_ok
             BtnOKFlg = True
             Header.Com_Setflg = True '/11/10
-            Header.CommState = 7 '/11/10
+            Header.CommState = DOCOMCHECK '/11/10
             Header.MainWork() '/11/10
-            ' Only a CommState of 2 lets the second MainWork run. Any other value shows the
-            ' message, resets the state to 2 and returns without closing, with the new values
+            ' Only a CommState of DONONE lets the second MainWork run. Any other value shows the
+            ' message, resets the state to DONONE and returns without closing, with the new values
             ' already kept in Header.
-            If Header.CommState = 2 Then
+            If Header.CommState = DONONE Then
                 Header.MainWork() '/11/10
             Else
                 MsgBox(My.Resources.msgbox006 + vbCrLf + My.Resources.msgbox007)
-                Header.CommState = 2
+                Header.CommState = DONONE
                 Return
             End If
-            Header.CommState = 8 '/11/10
+            Header.CommState = DOCONF '/11/10
             Header.MainWork() '/11/10
             Header.comsetend = True
             ' The port is closed here if it is still open, before the dialog goes away.
@@ -299,11 +299,11 @@ Public Class SubDisp_Com
             End If
             Me.Close()
         Else
-            ' Cancel stores nothing and sets state 8 without calling MainWork. Com_Setflg still
+            ' Cancel stores nothing and sets DOCONF without calling MainWork. Com_Setflg still
             ' becomes True, so only BtnOKFlg tells OK from Cancel.
             BtnOKFlg = False
             Header.Com_Setflg = True '/11/10
-            Header.CommState = 8 '/11/10
+            Header.CommState = DOCONF '/11/10
             Me.Close()
         End If
 

@@ -23,8 +23,8 @@ Public Class SubDisp_Info1
     End Sub
 
     Private Sub OKButton_Click(sender As System.Object, e As System.EventArgs) Handles OKButton.Click
-        ' Clears only bit 128, the information-view flag; Not 128 keeps every other MonStat bit.
-        MonStat = MonStat And (Not 128)
+        ' Clears only the information-view flag and keeps every other MonStat bit.
+        MonStat = MonStat And (Not MonitorStatus.MON_INF)
         Me.Close()
     End Sub
 

@@ -7,8 +7,8 @@ Public Class WaitDisp
 
         Label1.Text = My.Resources.msg014
 
-        'シリアルポート開通している？
-        If (Header.MonStat And 32) = 32 Then
+        ' MON_DID is set while an upload or download runs.
+        If (Header.MonStat And MonitorStatus.MON_DID) = MonitorStatus.MON_DID Then
             'Progress barのプロパティ設定
             WaitBar.Value = 0
             Label3.Text = My.Resources.msg011

@@ -127,8 +127,6 @@ Partial Public Class MainDisp
         Tab_Main_Hei = TabControl1.ItemSize.Height
 
 
-        Dim fn As String = path & "\SizeData.dt"
-
         Dim strdata As New System.Text.StringBuilder(3) '文字数の割り当て
 
         If Not String.IsNullOrEmpty(Format(Me.Width, "")) Then

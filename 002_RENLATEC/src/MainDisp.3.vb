@@ -8,24 +8,15 @@ Partial Public Class MainDisp
 
         Dim I As Integer
         Dim iDg As Integer
-        Dim Cnt As Integer
         Dim Ctrl As Control
-        Dim scale, ratio, ratioFontSize As Single
-        Dim mainWidth, mainHeight As Integer
+        Dim ratio As Single
         Dim addW As Single
         Dim myGraphics As Graphics
         Dim MyFont As Font
         Dim strText As String
         Dim MyFontEmpty As Font
-        Dim Parent_Name As Control
         Dim sizeFont As Single
-        Dim Parent_NameEmpty As Control
-        Dim sizeFontEmpty As Single
         Dim setFlg As Boolean
-        Dim fontName As String
-        Dim fontNameEmpty As Font
-        Dim gyou As Integer
-        Dim DgvFontWidthMargin As Integer = 5
 
         Dim strJE_str As String
         '****** 実行結果用Timerの処理負荷測定 ******
@@ -35,15 +26,6 @@ Partial Public Class MainDisp
 
         ''ControlのLeave処理を呼ぶ
         Me.Lbl_Type.Focus()
-
-        '画面サイズ取得
-        Dim Rect As Rectangle
-        Rect = System.Windows.Forms.Screen.PrimaryScreen.Bounds
-        mainHeight = Rect.Height
-        Rect = System.Windows.Forms.Screen.PrimaryScreen.Bounds
-        mainWidth = Rect.Width
-
-        Cnt = 0
 
         ''全てのコントロールの位置
         If Me.WindowState = FormWindowState.Minimized Then
@@ -124,8 +106,6 @@ Partial Public Class MainDisp
                     ' The padding spaces plus 35 px keep a margin around the text. The font drops
                     ' 0.1 pt at a time until the text fits the client width, or it is down to 1 pt.
                     strText = Ctrl.Text & "    "
-
-                    addW = 35
 
                     addW = myGraphics.MeasureString(strText, MyFontEmpty).Width
                     addW = addW + 35
@@ -273,8 +253,6 @@ Partial Public Class MainDisp
                                             Else
                                                 strJE_str = "-19.99～99.99  "
                                             End If
-                                            addW = 15
-
                                             addW = myGraphics.MeasureString(strJE_str, MyFontEmpty).Width
                                             addW = addW + 15
 

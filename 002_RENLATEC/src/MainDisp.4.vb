@@ -36,7 +36,6 @@ Partial Public Class MainDisp
     Public DegreeCheck() As String = {My.Resources.Tani_00, My.Resources.Tani_01}
     Public HighLowCheck() As String = {My.Resources.Tani_02, My.Resources.Tani_03}
     Public DataUNFlag As Boolean = False
-    Public TabCon As TabControl = TabControl1
 
     Public ComboAddress As New List(Of CmbAddr)
     Public ComboCheck As Boolean = False
@@ -80,26 +79,20 @@ Partial Public Class MainDisp
 
         AddHandler Me.Resize, AddressOf Form_Resize
         Dim A_File As System.IO.FileInfo
-        Dim FullPath As String
         Dim FA() As String
-        Dim FB() As String
         Dim B As String
         ' Each file in the Device folder adds the part of its name before the first "." as a
         ' device name. For example, "A.B.dat" gives "A". GetFiles throws if the folder doesn't
         ' exist.
         For Each A_File In directory.GetFiles()
-            FullPath = Strings.Left(A_File.Name, Len(A_File.Name))
-            FA = FullPath.Split(".")
+            FA = A_File.Name.Split(".")
             For Each B In FA
                 DeviceNames.Add(B)
                 Exit For
             Next
         Next
 
-        For Each DeviceName As String In DeviceNames
-        Next
-
-        Call Cmb1DataChenge()
+        Call Cmb1DataChange()
         dgView(0) = DG_data1
         dgView(1) = DG_data2
         dgView(2) = DG_data3
@@ -134,7 +127,7 @@ Partial Public Class MainDisp
             AddHandler dgView(i).CellValueChanged, AddressOf DataGridComboEdit
             AddHandler dgView(i).CellEndEdit, AddressOf DataGridEdit
             AddHandler dgView(i).Enter, AddressOf DataGridView_FocusChange
-            AddHandler dgView(i).KeyDown, AddressOf DataGridView_keyPress
+            AddHandler dgView(i).KeyDown, AddressOf DataGridView_KeyDown
         Next
         'シリーズ選択
         Cmb_1.Text = Nothing
@@ -154,12 +147,10 @@ Partial Public Class MainDisp
                 End If
                 If lbName1.Text = TypeName1 Then
                 Else
-                    Dim List_1 As String
                     Dim C() As String
-                    List_1 = TypeName1
                     ' Only the part before the first "-" is used. For example, "SGL-100" sets the
                     ' text to "SGL".
-                    C = List_1.Split("-")
+                    C = TypeName1.Split("-")
                     For Each B In C
                         Cmb_1.Text = B
                         Exit For
@@ -276,27 +267,27 @@ Partial Public Class MainDisp
     ''' stacked on the right. Tag must hold the grid's index into dgView. Any exception, such as a
     ''' missing current cell, is swallowed and the key is handled normally.
     ''' </summary>
-    Public Sub DataGridView_keyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Public Sub DataGridView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         ' DataGridView を取得
         Dim dv As DataGridView = CType(sender, DataGridView)
-        Dim SelColIndex As Integer
+        Dim SelRowIndex As Integer
         Select Case e.KeyCode
             Case Keys.Left
                 Try
                     If dv.CurrentCell.ColumnIndex = 0 Then
                         Select Case dv.Tag
                             Case 3
-                                SelColIndex = dv.CurrentCell.RowIndex
+                                SelRowIndex = dv.CurrentCell.RowIndex
                                 ' The row is clamped to the target grid's last row. For example,
                                 ' row 7 moving into a 5-row grid lands on row 4.
-                                If SelColIndex > dgView(0).RowCount - 1 Then SelColIndex = dgView(0).RowCount - 1
+                                If SelRowIndex > dgView(0).RowCount - 1 Then SelRowIndex = dgView(0).RowCount - 1
                                 dgView(0).Focus()
-                                dgView(0).CurrentCell = dgView(0).Rows(SelColIndex).Cells(2)
+                                dgView(0).CurrentCell = dgView(0).Rows(SelRowIndex).Cells(2)
                             Case 2
-                                SelColIndex = dv.CurrentCell.RowIndex
-                                If SelColIndex > dgView(1).RowCount - 1 Then SelColIndex = dgView(1).RowCount - 1
+                                SelRowIndex = dv.CurrentCell.RowIndex
+                                If SelRowIndex > dgView(1).RowCount - 1 Then SelRowIndex = dgView(1).RowCount - 1
                                 dgView(1).Focus()
-                                dgView(1).CurrentCell = dgView(1).Rows(SelColIndex).Cells(2)
+                                dgView(1).CurrentCell = dgView(1).Rows(SelRowIndex).Cells(2)
                         End Select
                     End If
                 Catch ex As Exception
@@ -306,21 +297,21 @@ Partial Public Class MainDisp
                     If dv.CurrentCell.ColumnIndex = 2 Then
                         Select Case dv.Tag
                             Case 0
-                                SelColIndex = dv.CurrentCell.RowIndex
-                                If SelColIndex > dgView(3).RowCount - 1 Then SelColIndex = dgView(3).RowCount - 1
+                                SelRowIndex = dv.CurrentCell.RowIndex
+                                If SelRowIndex > dgView(3).RowCount - 1 Then SelRowIndex = dgView(3).RowCount - 1
                                 dgView(3).Focus()
                                 ' The cell is set one row lower first (the last row stays the
                                 ' last), then to the target row.
-                                dgView(3).CurrentCell = dgView(3).Rows(Math.Min(SelColIndex + 1, dgView(3).RowCount - 1)).Cells(0)
-                                dgView(3).CurrentCell = dgView(3).Rows(SelColIndex).Cells(0)
+                                dgView(3).CurrentCell = dgView(3).Rows(Math.Min(SelRowIndex + 1, dgView(3).RowCount - 1)).Cells(0)
+                                dgView(3).CurrentCell = dgView(3).Rows(SelRowIndex).Cells(0)
                             Case 1
-                                SelColIndex = dv.CurrentCell.RowIndex
+                                SelRowIndex = dv.CurrentCell.RowIndex
                                 ' Grid 2 is hidden for non-SGL types, so the move only happens
                                 ' when it is visible.
                                 If dgView(2).Visible = True Then
-                                    If SelColIndex > dgView(2).RowCount - 1 Then SelColIndex = dgView(2).RowCount - 1
+                                    If SelRowIndex > dgView(2).RowCount - 1 Then SelRowIndex = dgView(2).RowCount - 1
                                     dgView(2).Focus()
-                                    dgView(2).CurrentCell = dgView(2).Rows(SelColIndex).Cells(0)
+                                    dgView(2).CurrentCell = dgView(2).Rows(SelRowIndex).Cells(0)
                                 End If
                         End Select
                     End If

@@ -285,7 +285,6 @@ Partial Public Class MainDisp
 
     Private Sub GetGridData(ByVal format As Integer)
         Dim Com_Comp As Integer = 0
-        Dim seldata As Integer
         Dim combocell0 As List(Of Integer) = New List(Of Integer) 'コンボボックスセルの行位置
         Dim nonAddr As List(Of Integer) = New List(Of Integer)
         Dim dgvcomlist As Integer      '行位置カウンター
@@ -322,7 +321,6 @@ Partial Public Class MainDisp
             dgvcomlist += 1
         Next
         For xNo = 0 To Me.dgView(format).RowCount - 1
-            seldata = 0
             If combocell0.Count > Com_Comp Then
                 If xNo = combocell0(Com_Comp) Then
                     Com_Comp += 1
@@ -337,9 +335,6 @@ Partial Public Class MainDisp
 
     '*****************************************************************************************************
     Private Sub UpdateDataGridView()
-        Dim xNo As Integer = 0              'ComboAddress.countカウント
-        Dim RowsCount As Integer = 0        'dgView(0-5).Rows.Addされたかを記録
-        Dim ComboRowsCount(5) As Integer        'dgView(0-5)同じdgView(0-5).Rowsのカウント
         Dim xNo1 As Integer
         Dim point(6) As Integer     'CurrentCellの再設定用
         Dim Point2(6) As Integer
@@ -394,7 +389,6 @@ Partial Public Class MainDisp
     '***PRIVATE***
     Private Sub Cmb_1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim xNo As Integer
-        Dim point(5) As Integer     'CurrentCellの再設定用
         ' With MonStat bit &H10 set the change is taken without asking, and DataGridViewChange
         ' then puts the selection back to TypeName2. With bit &H4 set, both questions must be
         ' answered Yes.
@@ -449,7 +443,7 @@ Partial Public Class MainDisp
     ''' Fills Cmb_1 with the device names of the family that the radio buttons choose: those
     ''' starting "SG" for RdB_1, the others for RdB_2. The callers select an item.
     ''' </summary>
-    Private Sub Cmb1DataChenge()
+    Private Sub Cmb1DataChange()
         Cmb_1.Items.Clear()
         For Each DeviceName As String In DeviceNames
             If DeviceName.StartsWith("SG") = RdB_1.Checked Then
@@ -467,7 +461,7 @@ Partial Public Class MainDisp
     ''' </summary>
     Private Sub RdB_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         RemoveHandler Cmb_1.SelectedIndexChanged, AddressOf Cmb_1_SelectedIndexChanged
-        Cmb1DataChenge()
+        Cmb1DataChange()
         If Cmb_1.Items.Count > 0 Then
             Cmb_1.SelectedIndex = 0
             Cmb_1_SelectedIndexChanged(sender, e)
@@ -476,7 +470,7 @@ Partial Public Class MainDisp
             RemoveHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
             RdB_1.Checked = Header.TypeName2.StartsWith("SG")
             RdB_2.Checked = Not RdB_1.Checked
-            Cmb1DataChenge()
+            Cmb1DataChange()
             Cmb_1.SelectedItem = Header.TypeName2
             AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
         End If
@@ -502,21 +496,21 @@ Partial Public Class MainDisp
         ViewDataAddress.Clear()
         ComboAddress.Clear()
         Dim count As Integer = 0            'LoadData.Command内行位置指定用カウンター
-        Dim addr_count As Integer = 0       'dgView用行位置指定用カウンター
-        Dim cmbtype As String
+        Dim comAddress As Integer = 0
+        Dim deviceFile As String
         ' A new model reloads its file from "Device\<name>.dt" under the application folder. With
         ' MonStat bit &H10 set the selection is first put back to TypeName2, with SelectedIndexChanged
         ' detached so the handler is not re-entered, and that model's file is read again.
         If Cmb_1.SelectedItem <> Header.TypeName2 Then
-            cmbtype = My.Application.Info.DirectoryPath
+            deviceFile = My.Application.Info.DirectoryPath
             If (Header.MonStat And &H10) = &H10 Then
                 RemoveHandler Me.Cmb_1.SelectedIndexChanged, AddressOf Me.Cmb_1_SelectedIndexChanged
                 Cmb_1.SelectedItem = Header.TypeName2
                 AddHandler Me.Cmb_1.SelectedIndexChanged, AddressOf Me.Cmb_1_SelectedIndexChanged
             End If
-            cmbtype &= "\Device\" & Cmb_1.SelectedItem & ".dt"
+            deviceFile &= "\Device\" & Cmb_1.SelectedItem & ".dt"
             Header.TypeName2 = Cmb_1.SelectedItem
-            DataFileRead(cmbtype)
+            DataFileRead(deviceFile)
 
         End If
 
@@ -577,79 +571,79 @@ Partial Public Class MainDisp
             End Select
 
             ' The address is read as hex here: "0014" gives 20, "0100" gives 256.
-            addr_count = Convert.ToInt32(Com.Address, 16)
-            If addr_count = 20 Then
+            comAddress = Convert.ToInt32(Com.Address, 16)
+            If comAddress = 20 Then
                 Header.LinearSize_Min = Com.Data
-            ElseIf addr_count = 19 Then
+            ElseIf comAddress = 19 Then
                 Header.LinearDeg = Com.Data
-            ElseIf addr_count = 21 Then
+            ElseIf comAddress = 21 Then
                 Header.LinearSize_Max = Com.Data
 
-            ElseIf addr_count = 22 Then
+            ElseIf comAddress = 22 Then
                 Header.UnitItem = Com.Data
-            ElseIf addr_count = 34 Then
+            ElseIf comAddress = 34 Then
                 Header.outView1(0) = Com.Data
-            ElseIf addr_count = 35 Then
+            ElseIf comAddress = 35 Then
                 Header.outView2(0) = Com.Data
-            ElseIf addr_count = 36 Then
+            ElseIf comAddress = 36 Then
                 Header.outUnder(0) = Com.Data
-            ElseIf addr_count = 37 Then
+            ElseIf comAddress = 37 Then
                 Header.outUpper(0) = Com.Data
-            ElseIf addr_count = 42 Then
+            ElseIf comAddress = 42 Then
                 If Com.Data = 0 Then
                     Header.nomalReverseFlag(0) = False
                 Else
                     Header.nomalReverseFlag(0) = True
                 End If
-            ElseIf addr_count = 43 Then
+            ElseIf comAddress = 43 Then
                 Header.Ratio(0) = Com.Data
-            ElseIf addr_count = 44 Then
+            ElseIf comAddress = 44 Then
                 Header.Bias(0) = Com.Data
-            ElseIf addr_count = 66 Then
+            ElseIf comAddress = 66 Then
                 Header.outView1(1) = Com.Data
-            ElseIf addr_count = 67 Then
+            ElseIf comAddress = 67 Then
                 Header.outView2(1) = Com.Data
-            ElseIf addr_count = 68 Then
+            ElseIf comAddress = 68 Then
                 Header.outUnder(1) = Com.Data
-            ElseIf addr_count = 69 Then
+            ElseIf comAddress = 69 Then
                 Header.outUpper(1) = Com.Data
-            ElseIf addr_count = 74 Then
+            ElseIf comAddress = 74 Then
                 If Com.Data = 0 Then
                     Header.nomalReverseFlag(1) = False
                 Else
                     Header.nomalReverseFlag(1) = True
                 End If
-            ElseIf addr_count = 75 Then
+            ElseIf comAddress = 75 Then
                 Header.Ratio(1) = Com.Data
-            ElseIf addr_count = 76 Then
+            ElseIf comAddress = 76 Then
                 Header.Bias(1) = Com.Data
                 ''偏差アラーム
-            ElseIf addr_count = 45 Then
+            ElseIf comAddress = 45 Then
                 Header.Inposi1(0) = Com.Data
-            ElseIf addr_count = 47 Then
+            ElseIf comAddress = 47 Then
                 Header.Inposi2(0) = Com.Data
-            ElseIf addr_count = 77 Then
+            ElseIf comAddress = 77 Then
                 Header.Inposi1(1) = Com.Data
-            ElseIf addr_count = 79 Then
+            ElseIf comAddress = 79 Then
                 Header.Inposi2(1) = Com.Data
                 ''偏差アラーム状態レジスタ
-            ElseIf addr_count = 46 Then
+            ElseIf comAddress = 46 Then
                 Header.outVal1(0) = Com.Data
-            ElseIf addr_count = 48 Then
+            ElseIf comAddress = 48 Then
                 Header.outVal2(0) = Com.Data
-            ElseIf addr_count = 78 Then
+            ElseIf comAddress = 78 Then
                 Header.outVal1(1) = Com.Data
-            ElseIf addr_count = 80 Then
+            ElseIf comAddress = 80 Then
                 Header.outVal2(1) = Com.Data
 
                 ''テーブルデータ登録 X軸
-            ElseIf addr_count >= 256 And addr_count <= 280 Then                        '100Hに変更
+            ElseIf comAddress >= 256 And comAddress <= 280 Then                        '100Hに変更
                 ' Addresses 256 to 280 fill LinearX_Data(0) to (24), e.g. "0105" = 261 goes to
                 ' index 5; 288 to 312 fill LinearY_Data the same way.
-                Header.LinearX_Data(addr_count - 256) = Com.Data
+                Header.LinearX_Data(comAddress - 256) = Com.Data
                 ''テーブルデータ登録 Y軸/
-            ElseIf addr_count >= 288 And addr_count <= 312 Then                        '120Hに変更
-                Header.LinearY_Data(addr_count - 288) = Com.Data
+            ElseIf comAddress >= 288 And comAddress <= 312 Then                        '120Hに変更
+                Header.LinearY_Data(comAddress - 288) = Com.Data
 
             End If
 

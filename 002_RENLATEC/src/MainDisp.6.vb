@@ -20,8 +20,8 @@ Partial Public Class MainDisp
             If LoadData.Command(index).Equals(command) Then Exit For
         Next index
 
-        Dim Format As Integer = LoadData.Command(index).Combo_Format
-        Select Case Format
+        Dim comboFormat As Integer = LoadData.Command(index).Combo_Format
+        Select Case comboFormat
 
             Case 0 '**********入力範囲**********
                 Dim deg As Integer
@@ -121,20 +121,20 @@ Partial Public Class MainDisp
 
                 If dataModel = 0 Then
                     For num = 0 To LoadData.UpperLimit(index, 0)
-                        If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(Format)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(Format)(num).JP_Data)
+                        If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).JP_Data)
                     Next
                 Else
                     ' On non-DC models only the first two choices are listed. Data above 1 is
                     ' reset to 0 so that Items(command.Data) at the end stays in range.
                     If command.Data > 1 Then command.Data = 0
                     For num = 0 To 1
-                        If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(Format)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(Format)(num).JP_Data)
+                        If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).JP_Data)
                     Next
                 End If
 
             Case 20 '**********ALARM MODE**********
                 For num = 0 To 1
-                    If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(Format)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(Format)(num).JP_Data)
+                    If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).JP_Data)
                 Next
                 dataCombo.DisplayMember = dataCombo.Items(0)
                 dgView(command.Format).Rows(x).Cells(1) = dataCombo
@@ -145,7 +145,7 @@ Partial Public Class MainDisp
 
             Case Else
                 For num = 0 To LoadData.UpperLimit(index, 0)
-                    If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(Format)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(Format)(num).JP_Data)
+                    If Header.JE_flg = True Then dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).EN_Data) Else dataCombo.Items.Add(CmbData.ComboItem(comboFormat)(num).JP_Data)
                 Next
         End Select
         dataCombo.DisplayMember = dataCombo.Items(0)
@@ -232,7 +232,7 @@ Partial Public Class MainDisp
 
     End Sub
 
-    Private Sub ViewDataSet(ByVal item As ComCommand.CommandBox, ByVal y As Integer, ByVal data As Integer)
+    Private Sub ViewDataSet(ByVal item As ComCommand.CommandBox, ByVal y As Integer, ByVal cmdIndex As Integer)
         Dim FPoint As Integer = 0       '小数点位置
         Dim DegPoint As String = ""     '表示形式
         Dim degValue As Integer = 0     'DegCommand用変換データ
@@ -295,7 +295,7 @@ Partial Public Class MainDisp
             ' value still counts as a change.
             If degValue <> item.Data Then Change_Data_Flag = True
 
-            If ((degValue <= LoadData.UpperLimit(data, 0)) And (degValue >= LoadData.UnderLimit(data, 0))) Then
+            If ((degValue <= LoadData.UpperLimit(cmdIndex, 0)) And (degValue >= LoadData.UnderLimit(cmdIndex, 0))) Then
                 ' The new value is stored only while Change_Flag is still False. The cell is then
                 ' redrawn from item.Data either way.
                 If Change_Flag = False Then
@@ -310,15 +310,15 @@ Partial Public Class MainDisp
             Else
                 ' Out-of-range values are clamped to the nearest limit and stored. The warning
                 ' appears only while no change has been recorded yet.
-                If degValue > LoadData.UpperLimit(data, 0) Then
+                If degValue > LoadData.UpperLimit(cmdIndex, 0) Then
 
                     If Change_Flag = False Then MsgBox(My.Resources.msgbox028 + vbNewLine + My.Resources.msgbox036)
-                    degValue = LoadData.UpperLimit(data, 0)
+                    degValue = LoadData.UpperLimit(cmdIndex, 0)
                     item.Data = degValue
 
-                ElseIf degValue < LoadData.UnderLimit(data, 0) Then
+                ElseIf degValue < LoadData.UnderLimit(cmdIndex, 0) Then
                     If Change_Flag = False Then MsgBox(My.Resources.msgbox028 + vbNewLine + My.Resources.msgbox035)
-                    degValue = LoadData.UnderLimit(data, 0)
+                    degValue = LoadData.UnderLimit(cmdIndex, 0)
                     item.Data = degValue
                 End If
                 item.Data = degValue
@@ -340,8 +340,8 @@ Partial Public Class MainDisp
     ''' </summary>
     ''' <param name="item">コマンドバッファ</param>
     ''' <param name="y">行番号</param>
-    ''' <param name="data">対象データ</param>
-    Private Sub ViewLimitCreate(ByVal item As ComCommand.CommandBox, ByVal y As Integer, ByVal data As Integer)
+    ''' <param name="cmdIndex">LoadData.Command 内の番号</param>
+    Private Sub ViewLimitCreate(ByVal item As ComCommand.CommandBox, ByVal y As Integer, ByVal cmdIndex As Integer)
         Dim FPoint As Integer = 0       '小数点位置
         Dim DegPoint As String = ""     '表示形式
 
@@ -353,9 +353,9 @@ Partial Public Class MainDisp
             If Header.JE_flg = True Then
                 ' The range text uses the same scale as the value. For example, limits -1999 and
                 ' 5600 with FPoint 1 give "-199.9 to 560.0". JE_flg chooses English " to " or "～".
-                dgView(item.Format).Rows(y).Cells(2).Value = ((LoadData.UnderLimit(data, 0) / (10 ^ FPoint)).ToString(DegPoint)) + " to " + (LoadData.UpperLimit(data, 0) / (10 ^ FPoint)).ToString(DegPoint)
+                dgView(item.Format).Rows(y).Cells(2).Value = ((LoadData.UnderLimit(cmdIndex, 0) / (10 ^ FPoint)).ToString(DegPoint)) + " to " + (LoadData.UpperLimit(cmdIndex, 0) / (10 ^ FPoint)).ToString(DegPoint)
             Else
-                dgView(item.Format).Rows(y).Cells(2).Value = ((LoadData.UnderLimit(data, 0) / (10 ^ FPoint)).ToString(DegPoint)) + "～" + (LoadData.UpperLimit(data, 0) / (10 ^ FPoint)).ToString(DegPoint)
+                dgView(item.Format).Rows(y).Cells(2).Value = ((LoadData.UnderLimit(cmdIndex, 0) / (10 ^ FPoint)).ToString(DegPoint)) + "～" + (LoadData.UpperLimit(cmdIndex, 0) / (10 ^ FPoint)).ToString(DegPoint)
             End If
         Else
             If Header.JE_flg = True Then
@@ -375,7 +375,6 @@ Partial Public Class MainDisp
     Private Sub ViewDataCreate(ByVal item As ComCommand.CommandBox, ByVal y As Integer)
         Dim FPoint As Integer = 0       '小数点位置
         Dim DegPoint As String = ""     '表示形式
-        Dim degValue As Integer = 0     'DegCommand用変換データ
         Dim DegPointFlag As Boolean = False
 
         '小数点条件チェック
@@ -649,14 +648,14 @@ Partial Public Class MainDisp
 
         If (result = vbYes) Then
             '選択されたとき
-            If (Header.ComStat And 8) = 8 Then
-                Header.MonState = 0
+            If (Header.ComStat And ComStatus.STS_MON) = ComStatus.STS_MON Then
+                Header.MonState = DOOFFLINE
                 SubDisp_Monitor.ReadTimer.Stop()
                 SubDisp_Monitor.Timer_Koshin.Enabled = False
                 Header.Monitor_Count = 0
                 SubDisp_Monitor.Btn_ONOFF.Text = My.Resources.msg005
                 SubDisp_Monitor.Btn_ONOFF.BackColor = Color.Gainsboro
-                Header.ComStat = Header.ComStat And &HFFFFFFF7
+                Header.ComStat = Header.ComStat And Not ComStatus.STS_MON
 
                 TabControl1.SelectedIndex = 0
 

@@ -242,7 +242,7 @@ Partial Public Class MainDisp
                     If Cmb_1.Text.Substring(0, 2) <> TypeName2.Substring(0, 2) Then
                         Cmb_1.Items.Clear()
                         ' The handler is detached so that setting the radio buttons does not run
-                        ' RdB_1_CheckedChanged while Cmb1DataChenge rebuilds the list. It is
+                        ' RdB_1_CheckedChanged while Cmb1DataChange rebuilds the list. It is
                         ' reattached afterwards.
                         RemoveHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                         If TypeName2.Substring(0, 2) = "SG" Then
@@ -252,7 +252,7 @@ Partial Public Class MainDisp
                             RdB_1.Checked = False
                             RdB_2.Checked = True
                         End If
-                        Cmb1DataChenge()
+                        Cmb1DataChange()
                         AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                     End If
                     Cmb_1.SelectedItem = TypeName2

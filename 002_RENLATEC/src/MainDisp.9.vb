@@ -67,7 +67,7 @@ Partial Public Class MainDisp
                             If Cmb_1.Text.Substring(0, 2) <> FileTypeName.Substring(0, 2) Then
 
                                 ' RdB_1's handler is detached so that setting Checked here does
-                                ' not run it. It is reattached after Cmb1DataChenge.
+                                ' not run it. It is reattached after Cmb1DataChange.
                                 RemoveHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                                 If FileTypeName.Substring(0, 2) = "SG" Then
                                     RdB_1.Checked = True
@@ -77,7 +77,7 @@ Partial Public Class MainDisp
                                     RdB_2.Checked = True
                                 End If
 
-                                Cmb1DataChenge()
+                                Cmb1DataChange()
                                 AddHandler RdB_1.CheckedChanged, AddressOf RdB_1_CheckedChanged
                             End If
                             Cmb_1.SelectedItem = FileTypeName

@@ -32,7 +32,6 @@ Partial Public Class MainDisp
     Private LoadData As ComCommandCheck.ComCommand
 
 
-    Public BtnSets() As Button
 
 
 #Region " Windows フォーム デザイナで生成されたコード "

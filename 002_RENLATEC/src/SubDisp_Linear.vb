@@ -19,8 +19,8 @@ Public Class SubDisp_Linear
     Private Const MAX_PAGE_COUNT As Integer = 1
     Private _pageNumber As Integer = 0
     Private _copyNumber As Integer = 0
-    Private _PrintHeight As Integer
     Private _printWidth As Integer
+    Private _printHeight As Integer
 
     Public Sub New(ByVal cmb As CmbData)
         CmbData = cmb
@@ -75,9 +75,6 @@ Public Class SubDisp_Linear
     'フォームサイズ変更時
     Private Sub SubDisp_Linear_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
-        Dim sw As New System.Diagnostics.Stopwatch
-        sw.Start()
-
         Dim ratio As Single = pbLinear.ClientRectangle.Width / Me.ClientRectangle.Width
         Dim ratioY As Single = pbLinear.ClientRectangle.Height / Me.ClientRectangle.Height
 
@@ -131,12 +128,6 @@ Public Class SubDisp_Linear
         MakeNumber(pbLinear.ClientRectangle.Width, pbLinear.ClientRectangle.Height)
         pbLinear.Image = canvas
         SubDisp_Resize()
-
-        sw.Stop()
-
-        If sw.Elapsed.Milliseconds > 5 Then
-            ratio = ratio + 1
-        End If
     End Sub
 
 
@@ -215,10 +206,6 @@ Public Class SubDisp_Linear
         Dim No2 As Integer = 0
         Dim No3 As Integer = 0
         Dim No4 As Integer = 0
-        Dim No5 As Integer = 0
-        Dim No6 As Integer = 0
-        Dim No7 As Integer = 0
-        Dim No8 As Integer = 0
 
 
         For Each ctl1 As Control In container.Controls
@@ -442,8 +429,8 @@ Public Class SubDisp_Linear
 
 
             Me.PrintDocument1.PrinterSettings = PrintDialog.PrinterSettings
-            _PrintHeight = 1000
-            _printWidth = 700
+            _printWidth = 1000
+            _printHeight = 700
 
             ' The screen factors for the designer-sized graph box: 984/1200 = 0.82 and 656/1200 =
             ' 0.5466667. These values and the print-sized canvas stay in place until the next
@@ -467,9 +454,8 @@ Public Class SubDisp_Linear
 
     Private Sub Printdocument1_Print(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
-        ' Called with width first, as in the screen call, so the page image is 1000 wide by 700
-        ' high, which suits the landscape page.
-        MakeNumber(_PrintHeight, _printWidth)
+        ' The page image is 1000 wide by 700 high, which suits the landscape page.
+        MakeNumber(_printWidth, _printHeight)
         Threading.Thread.Sleep(50)
         img = Me.canvas
 

@@ -116,14 +116,13 @@ Public Class SubDisp_Monitor
         Dim r As String
         ComSend_Flg = True
 
-        ComSend_Flg = True
         ' The poll step holds SGCom's lock, so the windows' writes, which take it too, do not change
         ' Header's address fields or use the port in the middle of it.
         SyncLock Header.SGCom
         Select Case Header.MonState
-            Case 0
+            Case Header.DOOFFLINE
                 '--OFF LINE--------------------------------------------------------------------
-            Case 1
+            Case Header.DOONLINE
                 '--ON LINE---------------------------------------------------------------------
 
                 Select Case Header.Monitor_Count
@@ -345,15 +344,15 @@ Public Class SubDisp_Monitor
                 If Header.Monitor_Count < 7 Then
                     Header.Monitor_Count += 1
                 End If
-            Case 2
+            Case Header.DOONLINESET
                 '--REMOTE----------------------------------------------------------------------
         End Select
         End SyncLock
 
 
         ' AutoReset is False, so each tick schedules the next one here. Setting MonState to
-        ' anything but 1 is what ends the polling loop.
-        If Header.MonState = 1 Then
+        ' anything but DOONLINE is what ends the polling loop.
+        If Header.MonState = Header.DOONLINE Then
             ReadTimer.Start()
         End If
 
@@ -374,7 +373,7 @@ Public Class SubDisp_Monitor
         If kekka = MsgBoxResult.Yes Then
             ' This follows the same shutdown order as the offline button. AlarmReader goes back to
             ' 10, so the alarm blocks are read again on the next monitoring session.
-            Header.MonState = 0
+            Header.MonState = Header.DOOFFLINE
             ReadTimer.Stop()
 
             AlarmReader = 10
@@ -384,7 +383,7 @@ Public Class SubDisp_Monitor
             Header.Monitor_Count = 0
             Btn_ONOFF.Text = My.Resources.msg005
             Btn_ONOFF.BackColor = Color.Gainsboro
-            Header.ComStat = Header.ComStat And Not &H8
+            Header.ComStat = Header.ComStat And Not Header.ComStatus.STS_MON
             Header.MonStat = Header.MonStat And Not &H40
             SyncLock Header.SGCom
                 If Header.Comopenflg = True Then
@@ -399,25 +398,25 @@ Public Class SubDisp_Monitor
 
     Private Sub Btn_ONOFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_ONOFF.Click
 
-        If Header.MonState = 0 Then
+        If Header.MonState = Header.DOOFFLINE Then
             '--------------------------------
             '   Monitoring開始
             '--------------------------------
             '       ComStat の設定を確認(切断中 or 通信可だった場合Mainからかける）
             '       通信中だったらMainからかけて~
             '       Monitoring中もMainを動かす。
-            If (Header.ComStat And 2) <> 2 Then
-                ' Bit 2 of ComStat must be set before the port is opened. When it is clear,
-                ' MainWork runs with CommState 7 and the bit is tested again.
-                Header.CommState = 7
+            If (Header.ComStat And Header.ComStatus.STS_CTU) <> Header.ComStatus.STS_CTU Then
+                ' STS_CTU must be set before the port is opened. When it is clear, MainWork
+                ' runs with DOCOMCHECK and the bit is tested again.
+                Header.CommState = Header.DOCOMCHECK
                 Header.MainWork()
             End If
-            If (Header.ComStat And 2) = 2 Then
+            If (Header.ComStat And Header.ComStatus.STS_CTU) = Header.ComStatus.STS_CTU Then
                 If Header.Comopenflg = False Then
                     If Header.SGCom.PortOpen() = False Then
                         MsgBox(My.Resources.msgbox039 & vbCrLf & My.Resources.msgbox009, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.msg003)
-                        ' Clearing bit 2 makes the next click go through MainWork again.
-                        Header.ComStat = Header.ComStat And Not &H2
+                        ' Clearing STS_CTU makes the next click go through MainWork again.
+                        Header.ComStat = Header.ComStat And Not Header.ComStatus.STS_CTU
                         Exit Sub
                     Else
                         Header.Comopenflg = True
@@ -425,13 +424,13 @@ Public Class SubDisp_Monitor
                 End If
 
 
-                Header.MonState = 1 'Monitoring開始
+                Header.MonState = Header.DOONLINE 'Monitoring開始
                 Header.Monitor_Count = 0
                 Btn_ONOFF.Text = My.Resources.msg006
                 Btn_ONOFF.BackColor = Color.Aqua
                 Header.Com_Count = 0
                 Lbl_Type2.Text = Nothing
-                Header.ComStat = Header.ComStat Or &H8
+                Header.ComStat = Header.ComStat Or Header.ComStatus.STS_MON
                 ' ReadTimer starts the startup reads from Monitor_Count 0, while Timer_Koshin
                 ' redraws on the UI thread.
                 Timer_Koshin.Enabled = True
@@ -447,13 +446,13 @@ Public Class SubDisp_Monitor
             '--------------------------------
             '   Monitoringストップ
             '--------------------------------
-            Header.MonState = 0
+            Header.MonState = Header.DOOFFLINE
             ' MonState is cleared before Stop, so a tick already running does not restart the
             ' timer. The 100 ms pause equals the ReadTimer interval.
             ReadTimer.Stop()
             System.Threading.Thread.Sleep(100)
             Timer_Koshin.Enabled = False
-            Header.ComStat = Header.ComStat And Not &H8
+            Header.ComStat = Header.ComStat And Not Header.ComStatus.STS_MON
             Btn_ONOFF.Text = My.Resources.msg005
             Btn_ONOFF.BackColor = Color.FromArgb(240, 240, 240)
             OS1.BackColor = Color.White
@@ -535,7 +534,7 @@ Public Class SubDisp_Monitor
 
             OS_A1.BackColor = Color.White
             OS_A2.BackColor = Color.White
-            ' Com_Count alternates between 0 and 1 each tick, so OS1 blinks orange. Rump_Change
+            ' Com_Count alternates between 0 and 1 each tick, so OS1 blinks orange. Lamp_Change
             ' does the same in the normal view.
             If Header.Com_Count = 0 Then
                 OS1.BackColor = Color.Orange
@@ -642,9 +641,9 @@ Public Class SubDisp_Monitor
         End If
 
         Text_PV_Change(1)
-        Alarm_Rump_Change()
+        Alarm_Lamp_Change()
 
-        Rump_Change(1)
+        Lamp_Change(1)
     End Sub
 
     Private Sub ConverterView()
@@ -683,7 +682,7 @@ Public Class SubDisp_Monitor
 
         Text_PV_Change(0)
         Text_MV_Change()
-        Rump_Change(0)
+        Lamp_Change(0)
     End Sub
 
 
@@ -716,15 +715,15 @@ Public Class SubDisp_Monitor
         End If
 
         Text_PV_Change(1)
-        Palse_Rump_Change()
-        Rump_Change(1)
+        Palse_Lamp_Change()
+        Lamp_Change(1)
 
 
     End Sub
 
     Private Sub Text_PV_Change(ByVal model As Integer)
 
-        ' Status bits 1 and 2 replace the value with a message text. Rump_Change lights OS_A1 on
+        ' Status bits 1 and 2 replace the value with a message text. Lamp_Change lights OS_A1 on
         ' the same bits.
         If (Header.MonSTATUS1 And &H1) = &H1 Then
             Lbl_PV1.Text = My.Resources.msg049
@@ -884,7 +883,7 @@ Public Class SubDisp_Monitor
 
     End Sub
 
-    Private Sub Rump_Change(ByVal model As Integer)
+    Private Sub Lamp_Change(ByVal model As Integer)
 
         If (Header.MonSTATUS1 And &H1) = &H1 Or (Header.MonSTATUS1 And &H2) = &H2 Then
             OS_A1.BackColor = Color.Red
@@ -917,7 +916,7 @@ Public Class SubDisp_Monitor
 
     End Sub
 
-    Private Sub Alarm_Rump_Change()
+    Private Sub Alarm_Lamp_Change()
 
         If (Header.MonSTATUS1 And &H2000) = &H2000 Then
             ' A zero alarm setting marks the lamp unused. It turns LightGray, and
@@ -990,7 +989,7 @@ Public Class SubDisp_Monitor
 
     End Sub
 
-    Private Sub Palse_Rump_Change()
+    Private Sub Palse_Lamp_Change()
         If (Header.MonSTATUS1 And &H2000) = &H2000 Then
             For i As Integer = 0 To 17
                 ' The selected pulse rate is the button whose index equals readdata(2).
@@ -1048,7 +1047,7 @@ Public Class SubDisp_Monitor
         Header.Dnum = Nothing
         Header.Bnum = Nothing
         ' The block address is (almno + 2) * 16, so almno 0 to 3 gives 32, 48, 64 and 80 (&H0020
-        ' to &H0050). These are the readdata indexes Alarm_Rump_Change tests to grey out an unused
+        ' to &H0050). These are the readdata indexes Alarm_Lamp_Change tests to grey out an unused
         ' lamp.
         Dim itemd As String = ((almno + 2) * 16).ToString("X4")
         Dim readitem As Integer = (almno + 2) * 16
@@ -1194,17 +1193,17 @@ Public Class SubDisp_Monitor
             Task.Factory.StartNew _
             (Sub()
                  Dim senddata, recdata, recnum As String
-                 Dim socket As Microsoft.VisualBasic.PowerPacks.OvalShape = DirectCast(sender, Microsoft.VisualBasic.PowerPacks.OvalShape)
+                 Dim lamp As Microsoft.VisualBasic.PowerPacks.OvalShape = DirectCast(sender, Microsoft.VisualBasic.PowerPacks.OvalShape)
                  Dim flag As Short = 0
                  ' The lamp colour decides the command: Aqua sends state 1, Red sends 0, and
                  ' LightGray sends nothing. Worked: clicking an Aqua OS_Alm2 (Tag "1") sends
                  ' 1*256+1 = 257, which is "0101".
-                 If socket.BackColor = Color.Aqua Then
+                 If lamp.BackColor = Color.Aqua Then
                      flag = 1
-                 ElseIf socket.BackColor = Color.LightGray Then
+                 ElseIf lamp.BackColor = Color.LightGray Then
                      Exit Sub
                  End If
-                 senddata = CInt(socket.Tag * 256 + flag).ToString("X4")
+                 senddata = CInt(lamp.Tag * 256 + flag).ToString("X4")
                  recdata = Nothing
                  recnum = Nothing
                  Dim data As String
@@ -1272,7 +1271,7 @@ Public Class SubDisp_Monitor
     End Sub
 
     ''' <summary>
-    ''' Each array index must equal the button Tag, since Palse_Rump_Change lights PalseButton(i)
+    ''' Each array index must equal the button Tag, since Palse_Lamp_Change lights PalseButton(i)
     ''' when item 2 reads i.
     ''' </summary>
     Private Sub PalseButtonSetting()

@@ -39,8 +39,6 @@ Public Class ViewMode
             For column = 0 To 3
                 ' Events from all boxes come here, so the sender is located in the grid first.
                 If tbBox(rows).Data(column) Is sender Then
-                    ' MakeData takes the row first and the column second, whatever its parameter
-                    ' names say.
                     If MakeData(rows, column) = False Then
                         Select Case rows
                             Case 1
@@ -93,7 +91,7 @@ Public Class ViewMode
     ''' Key handler for the boxes: arrows and Backspace move between boxes, and an accepted
     ''' character key empties the box first so the new character replaces the old one.
     ''' </summary>
-    Private Sub Text_KeyPless(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Text_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
         Dim column, rows As Integer
         For rows = 0 To 1
             For column = 0 To 3
@@ -210,16 +208,14 @@ Public Class ViewMode
                                     End If
                             End Select
                         Case Else
-                                ' 65 to 90 are Keys.A to Keys.Z, 48 to 57 Keys.D0 to Keys.D9, 96
-                                ' to 105 Keys.NumPad0 to Keys.NumPad9. Clearing on the key press
-                                ' happens before the character is inserted.
-                                If e.KeyCode >= 65 And e.KeyCode <= 90 Then
+                                ' Clearing on the key press happens before the character is inserted.
+                                If e.KeyCode >= Keys.A And e.KeyCode <= Keys.Z Then
                                     tbBox(rows).Data(column).Text = ""
                                 End If
-                                If e.KeyCode >= 48 And e.KeyCode <= 57 Then
+                                If e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 Then
                                     tbBox(rows).Data(column).Text = ""
                                 End If
-                                If e.KeyCode >= 96 And e.KeyCode <= 105 Then
+                                If e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9 Then
                                     tbBox(rows).Data(column).Text = ""
                                 End If
                                 ' Other keys keep the text and leave the check to TextChanged.
@@ -238,21 +234,19 @@ Public Class ViewMode
     ''' Returns False only for text CheckASCIICode rejects, after showing msgbox050; lower-case
     ''' letters are upper-cased in place.
     ''' </summary>
-    Private Function MakeData(ByVal Count As Integer, ByVal rows As Integer) As Boolean
-        Dim str As String = ""
+    Private Function MakeData(ByVal rows As Integer, ByVal column As Integer) As Boolean
         Dim cha As Integer
 
-        cha = CheckASCIICode(tbBox(Count).Data(rows).Text)
+        cha = CheckASCIICode(tbBox(rows).Data(column).Text)
         ' A code from 0 to 25 means a letter.
         If cha <= 25 And cha <> -1 Then
-            If tbBox(Count).Data(rows).Text >= "a" And tbBox(Count).Data(rows).Text <= "z" Then
-                RemoveHandler tbBox(Count).Data(rows).TextChanged, AddressOf Text_TextChanged
-                cha = Asc(tbBox(Count).Data(rows).Text.Chars(0))
-                str += (cha - 97).ToString + " "
+            If tbBox(rows).Data(column).Text >= "a" And tbBox(rows).Data(column).Text <= "z" Then
+                RemoveHandler tbBox(rows).Data(column).TextChanged, AddressOf Text_TextChanged
+                cha = Asc(tbBox(rows).Data(column).Text.Chars(0))
                 ' E.g. "b": Asc gives 98, 98 - 97 = 1, Chr(1 + 65) = "B". The handler is off so
                 ' this rewrite is not checked again.
-                tbBox(Count).Data(rows).Text = Chr(cha - 97 + Asc("A"))
-                AddHandler tbBox(Count).Data(rows).TextChanged, AddressOf Text_TextChanged
+                tbBox(rows).Data(column).Text = Chr(cha - 97 + Asc("A"))
+                AddHandler tbBox(rows).Data(column).TextChanged, AddressOf Text_TextChanged
             End If
         ElseIf cha = -1 Then
             MessageBox.Show(My.Resources.msgbox050)
@@ -304,7 +298,7 @@ Public Class ViewMode
             For column As Integer = 0 To 3
                 tbBox(rows).Data(column).Text = Multi_Text(rows * 4 + 3 - column)
                 AddHandler tbBox(rows).Data(column).TextChanged, AddressOf Text_TextChanged
-                AddHandler tbBox(rows).Data(column).KeyDown, AddressOf Text_KeyPless
+                AddHandler tbBox(rows).Data(column).KeyDown, AddressOf Text_KeyDown
                 AddHandler tbBox(rows).Data(column).LostFocus, AddressOf Text_LostFocus
             Next
         Next
@@ -326,20 +320,19 @@ Public Class ViewMode
     ''' </summary>
     Private Sub ViewMode_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
         Dim NO As Integer
-        Dim Crms, rows As Short
-        Dim str As String = ""
+        Dim column, rows As Short
 
 
         For rows = 0 To 1
-            For Crms = 0 To 3
-                NO = CheckASCIICode(tbBox(rows).Data(Crms).Text)
+            For column = 0 To 3
+                NO = CheckASCIICode(tbBox(rows).Data(column).Text)
                 If NO = -1 Then
                     e.Cancel = True
                     Return
                 Else
                     ' Upper columns 0 to 3 go to slots 115 down to 112, lower columns 0 to 3 to
                     ' 119 down to 116.
-                    Select Case Crms
+                    Select Case column
                         Case 0
                             If rows = 0 Then
                                 setdata(115) = NO
@@ -365,7 +358,6 @@ Public Class ViewMode
                                 setdata(116) = NO
                             End If
                     End Select
-                    str = Nothing
                 End If
             Next
         Next
@@ -381,7 +373,6 @@ Public Class ViewMode
     ''' </summary>
     Private Sub ViewChangeUpload(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim NO, i As Short
-        Dim str As String = ""
 
         i = 0
         For NO = 112 To 119

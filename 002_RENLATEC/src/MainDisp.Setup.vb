@@ -196,7 +196,7 @@ Partial Public Class MainDisp
         Btn_Monitor.Text = My.Resources.msg047
         Btn_01.Text = My.Resources.msg039
         Btn_02.Text = My.Resources.msg055
-        CommState = 2
+        CommState = DONONE
         Call Header.MainWork()
         Call Status1Check()
         RdB_1.Checked = True
